@@ -8,6 +8,7 @@ Module GlobalVariables
     Public MyWorkspace As DAO.Workspace
     Public MyDatabaseWf As DAO.Database
     Public MissErr As String
+    Public MyApTitle As String = "Message"
     Public DlyTbl As DAO.Recordset
     Public WeatherFile As Boolean
     Public CManFile As Boolean
