@@ -40,13 +40,14 @@ Friend Module UI
             Files.Enqueue(answer)
         Next
         Dim failure As Exception = Nothing
-        host.Invoke(Sub()
-                        Try
-                            action()
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                    End Sub)
+        Dim done As IAsyncResult = host.BeginInvoke(Sub()
+                                                       Try
+                                                           action()
+                                                       Catch ex As Exception
+                                                           failure = ex
+                                                       End Try
+                                                   End Sub)
+        If Not done.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the forms did not finish: " & String.Join(", ", Messages))
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 

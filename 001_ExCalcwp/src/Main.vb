@@ -72,6 +72,7 @@ Public Class Main
         ' first  line
         objReader.Close()
         Y = 0
+        syear = ""
         ' Only commas advance Y here, so field 1 is the whole second column. Its first two
         ' characters must read as a number from 1 to 12, taken as a month.
         For X = 1 To Len(Buffer)
@@ -88,8 +89,8 @@ Public Class Main
         Next X
 
         syear = Trim(syear)
-        If CDbl(Mid(syear, 1, 2)) > 0 Then
-            If CDbl(Mid(syear, 1, 2)) < 13 Then
+        If Val(Mid(syear, 1, 2)) > 0 Then
+            If Val(Mid(syear, 1, 2)) < 13 Then
                 Climatolfilter1()
             Else
                 MsgBox(" The File you seleced is not a valued Noaa txt File", MsgBoxStyle.Critical)
