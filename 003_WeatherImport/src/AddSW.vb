@@ -41,12 +41,12 @@ Public Class AddSW
 
         stPos = Len(MDBPath)
         stVal = ""
-        ' Finds the position of the last backslash. For "C:\data\w.mdb", p is 8, MDBName is
-        ' "w.mdb" and MDBPath2 is "C:\data\". With no backslash p stays 0 and the whole path
+        ' Finds the position of the last \ or /. For "C:\data\w.mdb", p is 8, MDBName is
+        ' "w.mdb" and MDBPath2 is "C:\data\". With neither p stays 0 and the whole path
         ' becomes MDBName.
         For i = 1 To stPos
             stVal = Mid$(MDBPath, i, 1)
-            If stVal = "\" Then
+            If stVal = "\" Or stVal = "/" Then
                 p = i
             End If
         Next i

@@ -506,8 +506,8 @@ ErrBlk:
     End Sub
 
     ''' <summary>
-    ''' Converts Tmax and Tmin in place. Each run converts the stored values again, so it must run
-    ''' only once on Celsius data.
+    ''' Converts Tmax and Tmin in place from Fahrenheit to Celsius, as the .dly stores them. Each run
+    ''' converts the stored values again, so it must run only once on Fahrenheit data.
     ''' </summary>
     Sub Changetemp()
 
@@ -518,8 +518,8 @@ ErrBlk:
             .Index = "date"
             Do Until .EOF
                 .Edit()
-                .Fields("Tmax").Value = CentToFaren(.Fields("Tmax").Value)
-                .Fields("Tmin").Value = CentToFaren(.Fields("Tmin").Value)
+                .Fields("Tmax").Value = FarenToCent(.Fields("Tmax").Value)
+                .Fields("Tmin").Value = FarenToCent(.Fields("Tmin").Value)
                 .Update()
                 .MoveNext()
             Loop

@@ -526,11 +526,11 @@ MyErrorHandler:
         mypathlen = Len(Globle.MDBPath)
         bufferx = ""
         Dim y As Integer
-        ' y ends at the last backslash. For C:\Data\ws.mdb, y is 8, MDBName is ws.mdb and MDBPath2
-        ' is C:\Data\. With no backslash, y is 0 and the whole text becomes the name.
+        ' y ends at the last \ or /. For C:\Data\ws.mdb, y is 8, MDBName is ws.mdb and MDBPath2
+        ' is C:\Data\. With neither, y is 0 and the whole text becomes the name.
         For XX = 1 To mypathlen
             bufferx = Mid(Globle.MDBPath, XX, 1)
-            If bufferx = "\" Then
+            If bufferx = "\" Or bufferx = "/" Then
                 y = XX
             End If
         Next
@@ -629,7 +629,7 @@ MyErrorHandler:
         Dim y As Integer
         For XX = 1 To mypathlen
             bufferx = Mid(Globle.MDBPath, XX, 1)
-            If bufferx = "\" Then
+            If bufferx = "\" Or bufferx = "/" Then
                 y = XX
             End If
         Next
@@ -690,7 +690,7 @@ MyErrorHandler:
         Dim y As Integer
         For XX = 1 To mypathlen
             bufferx = Mid(Globle.MDBPath, XX, 1)
-            If bufferx = "\" Then
+            If bufferx = "\" Or bufferx = "/" Then
                 y = XX
             End If
         Next

@@ -33,7 +33,7 @@ Public Class frmEdit
         ' are not undone here.
         msgtxt = MsgBox("Are you sure you want to exit without save changes?", vbInformation + vbYesNo, "Message from: Edit dly")
         If msgtxt = vbYes Then
-            DatabaseOut.Close()
+            DatabaseOut?.Close()
             Me.Close()
             frmEdit1.Show()
         Else
@@ -1095,8 +1095,8 @@ ErrHand:
         Exportfilename = importfilename
         Call Writeflatfile()
         frmSave.Close()
-        DatabaseOut.Close()
-        dbsDB.Close()
+        DatabaseOut?.Close()
+        dbsDB?.Close()
         Me.Close()
         frmEdit1.Show()
 

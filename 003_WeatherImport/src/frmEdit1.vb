@@ -65,13 +65,13 @@ oops:
         Dim ii As Integer = 0
         Dim TemPS2 As String
 
-        ' Finds the last backslash so the folder keeps its trailing separator, e.g.
-        ' "C:\cpm0320V2\x.mdb" gives ii = 13 and "C:\cpm0320V2\". With no backslash, ii stays 0
+        ' Finds the last \ or / so the folder keeps its trailing separator, e.g.
+        ' "C:\cpm0320V2\x.mdb" gives ii = 13 and "C:\cpm0320V2\". With neither, ii stays 0
         ' and both paths become "".
         For i = 1 To j
             TempS = Mid(MDBPath, i, 1)
 
-            If TempS = "\" Then
+            If TempS = "\" Or TempS = "/" Then
                 ii = i
             End If
         Next
