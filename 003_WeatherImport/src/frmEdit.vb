@@ -892,11 +892,12 @@ ErrHand:
         If Row < 2 Then Exit Sub
         Col = e.ColumnIndex
         If Col < 4 Then Exit Sub
-        ' Clearing a New cell also clears its pending edit, so the save skips that field.
-        If DataGridView1.Rows(Row).Cells(Col).Value = "" Then
+        ' Clearing a New cell also clears its pending edit, so the save skips that field. The text
+        ' typed is read, as Mono raises this event before it stores the value in the cell.
+        If DataGridView1.Rows(Row).Cells(Col).EditedFormattedValue = "" Then
             DelArray(Col, Row) = ""
         Else
-            CheckV = DataGridView1.Rows(Row).Cells(Col).Value
+            CheckV = DataGridView1.Rows(Row).Cells(Col).EditedFormattedValue
 
             Select Case Col
 
