@@ -4,8 +4,11 @@ Imports WeatherImport
 Public Class WeatherImportTests
     Friend Shared ReadOnly Installed As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
 
-    ''' <summary>Starts WeatherImport as its start does: the main menu, shown.</summary>
+    ''' <summary>Starts WeatherImport as its start does, its windows closed: the main menu, shown.</summary>
     Friend Shared Function Menu() As fMain
+        For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            open.Close()
+        Next
         WeatherImport.My.MyProject.Forms.fMain = Nothing
         Dim main As fMain = Started(Function() WeatherImport.My.MyProject.Forms.fMain)
         main.Show()
@@ -129,5 +132,83 @@ Public Class WeatherImportTests
                    editor.cmdBack2.PerformClick()
                End Sub)
         Assert.Equal({"  2021   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2021   1   2   999   999   999   999   999   999 0.000"}, IO.File.ReadAllLines(file))
+    End Sub
+
+    ''' <summary>The processes whose command line names the program.</summary>
+    Friend Shared Function Running(ByVal program As String) As List(Of Integer)
+        Dim found As New List(Of Integer)
+        For Each proc As String In Directory.GetDirectories("/proc")
+            Dim id As Integer
+            If Integer.TryParse(Path.GetFileName(proc), id) AndAlso id <> Process.GetCurrentProcess().Id Then
+                Try
+                    If IO.File.ReadAllText(proc & "/cmdline").Contains(program) Then found.Add(id)
+                Catch ex As IOException
+                End Try
+            End If
+        Next
+        Return found
+    End Function
+
+    <Fact>
+    Public Sub TheDownloadScreenListsTheSitesAndConvertStartsTheSitesFilter()
+        UI.Run(Sub()
+                   Click(Menu(), "Button1")
+                   Dim download As fDownLoad = WeatherImport.My.MyProject.Forms.fDownLoad
+                   Assert.Equal(4, download.cboAddress.Items.Count)
+                   Assert.Equal("https://texaset.tamu.edu/", download.cboAddress.Text)
+                   Assert.Equal("TexasEtFilter.exe", DlyString)
+                   download.cboAddress.SelectedItem = "https://www.ncdc.noaa.gov/cdo-web/"
+                   Assert.Equal("NOAAFIlter.exe", DlyString)
+                   Assert.Equal("Convert NOAA Weather .txt File To Weather File(.dly)", download.cmdConvert.Text)
+                   download.CmdMHelp.PerformClick()
+                   Assert.EndsWith("NOAA.pdf", WeatherImport.My.MyProject.Forms.frmAdobe.AxAcroPDF1.src)
+                   Assert.True(IO.File.Exists(WeatherImport.My.MyProject.Forms.frmAdobe.AxAcroPDF1.src))
+                   download.cmdConvert.PerformClick()
+               End Sub)
+        Dim started As List(Of Integer) = Nothing
+        For wait As Integer = 1 To 50
+            started = Running("NOAAFIlter.exe")
+            If started.Count > 0 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.NotEmpty(started)
+        started.ForEach(Sub(id) Process.GetProcessById(id).Kill())
+    End Sub
+
+    <Fact>
+    Public Sub NewCellsAreCheckedAgainstTheirRanges()
+        Dim file As String = Dly(NewFolder(), "ranges.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00")
+        UI.Run(Sub()
+                   Dim grid As DataGridView = Edit(file).DataGridView1
+                   Type(grid, 2, 4, "-1")
+                   Buttons.Enqueue("Yes")
+                   Type(grid, 2, 10, "400")
+                   Buttons.Enqueue("No")
+                   Type(grid, 2, 6, "60")
+                   Type(grid, 2, 12, "150")
+                   Type(grid, 2, 14, "5")
+                   Assert.Equal({"", "400", "", "", "5"}, {4, 10, 6, 12, 14}.Select(Function(c) CStr(DelArray(c, 2))))
+                   Assert.Equal(4, Messages.Count)
+                   Assert.Contains("Can not be less then 0", Messages(0))
+                   Assert.Contains("out of the upper range. do you want to keep it", Messages(1))
+                   Assert.Contains("out of the upper range. ", Messages(3))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LeapYearsAndMonthLengths()
+        Assert.Equal({False, True, True, False}, {1900, 2000, 2024, 2023}.Select(Function(y) CBool(Leapyear(y))))
+        For Each c In {({2024, 2, 29, 1}), ({2023, 2, 29, 0}), ({2023, 4, 31, 0}), ({2023, 4, 30, 1}), ({2023, 13, 1, 0}), ({2023, 1, 0, 0})}
+            Leapyear(c(0))
+            GoodDate = True
+            CkMyDate(c(1), c(2))
+            Assert.True(GoodDate = (c(3) = 1), c(0) & "/" & c(1) & "/" & c(2))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheFormattersPadToTheirWidths()
+        Assert.Equal({"  2020", "  12", "   0", "  10.5", "   2.5", "  0.00", " 0.000", "     0"},
+                     {f6x_0(2020), f4x_0(12), f4x_0(0), f6_1(10.54), f6_2(2.5), f6_2(0), f6_3(0), f6_1(0.04)})
     End Sub
 End Class
