@@ -125,8 +125,8 @@ oops:
                 cboSelST.Items.Add(Trim(.Fields("Lookup").Value))
                 WSArray(1, kk) = Trim(.Fields("Lookup").Value)
                 ' The daily file path is the chosen folder plus the trimmed STATION value plus
-                ' ".DLY".
-                WSArray(2, kk) = DLYPath + Trim(.Fields("STATION").Value) + ".DLY"
+                ' ".dly", the name the station's daily file is written and deleted under.
+                WSArray(2, kk) = DLYPath + Trim(.Fields("STATION").Value) + ".dly"
                 .MoveNext()
             Loop
         End With
