@@ -225,6 +225,7 @@ ErrorHandler:
                     Else
                         .Fields("CO2").Value = CInt(0)
                     End If
+                    .Update()
                 End If
             End While
             strmRead.Close()

@@ -735,7 +735,7 @@ ErrBlk:
         Dim i As Integer
         '***********************************
         Dim wxpmProcess As New Process
-        Dim theargs As New ProcessStartInfo("" & WPath & "WXPM3020A.bat")
+        Dim theargs As New ProcessStartInfo("" & WPath & If(Environment.OSVersion.Platform = PlatformID.Unix, "WXPM3020.exe", "WXPM3020A.bat"))
 
 
         wxpmProcess.StartInfo = theargs
@@ -782,7 +782,7 @@ ErrorHandler:
 
         '***********************************
         Dim wxgnProcess As New Process
-        Dim theargs As New ProcessStartInfo("" & WPath & "WXGN3020A.bat")
+        Dim theargs As New ProcessStartInfo("" & WPath & If(Environment.OSVersion.Platform = PlatformID.Unix, "WXGN3020.exe", "WXGN3020A.bat"))
 
         wxgnProcess.StartInfo = theargs
         wxgnProcess.Start()
@@ -1263,6 +1263,7 @@ ErrBlk:
                     .Fields("precip").Value = (Val(Trim(Mid(buffer, 33, 6))))
                     .Fields("RHUM").Value = (Val(Trim(Mid(buffer, 39, 6))))
                     .Fields("wind").Value = (Val(Trim(Mid(buffer, 45, 6))))
+                    .Update()
                 End If
             Loop
             sr.Close()

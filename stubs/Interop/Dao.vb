@@ -201,6 +201,12 @@ Namespace Microsoft.Office.Interop.Access.Dao
                     End Using
                 End Using
                 If cols.Count = 0 Then Err.Raise(3800, "DAO.Recordset", "'" & v & "' is not an index in this table.")
+                If String.Equals(v, indexName, StringComparison.OrdinalIgnoreCase) Then
+                    ' the same order again: the rows are already in it
+                    Forget()
+                    MoveTo(0)
+                    Exit Property
+                End If
                 indexName = v
                 keyCols = cols.ToArray()
                 Load()

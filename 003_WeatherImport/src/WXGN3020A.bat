@@ -1,0 +1,2 @@
+cd %~dp0
+START "" "WXGN3020.exe"

@@ -1,0 +1,76 @@
+Imports WeatherImport
+Imports Dao = Microsoft.Office.Interop.Access.Dao
+
+''' <summary>Create and update weather stations, through the two weather programs' stand-ins.</summary>
+Public Class StationBuildTests
+
+    ''' <summary>The value of a column in the first row of a table whose field matches.</summary>
+    Friend Shared Function Value(ByVal mdb As String, ByVal table As String, ByVal field As String, ByVal match As String, ByVal column As String) As Object
+        Dim db As Dao.Database = New Dao.DBEngine().OpenDatabase(mdb)
+        Dim rs As Dao.Recordset = db.OpenRecordset(table)
+        Dim found As Object = Nothing
+        Do Until rs.EOF Or found IsNot Nothing
+            If rs.Fields(field).Value = match Then found = rs.Fields(column).Value
+            rs.MoveNext()
+        Loop
+        db.Close()
+        Return found
+    End Function
+
+    ''' <summary>Types into a box and leaves it, as a person does.</summary>
+    Friend Shared Sub Enter(ByVal box As TextBox, ByVal text As String, ByVal nextBox As Control)
+        box.Focus()
+        box.Text = text
+        nextBox.Focus()
+    End Sub
+
+    <Fact>
+    Public Sub UpdateAddsTheDaysAndTheGeneratorFillsTheRest()
+        Dim folder As String = StationTests.Stations()
+        Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
+        UI.Run(Sub()
+                   Click(WeatherImportTests.Menu(), "CmdAddDly")
+                   Dim update As frmUpdateWS = WeatherImport.My.MyProject.Forms.frmUpdateWS
+                   update.cboSW.SelectedItem = "TXHOUSTON"
+                   Files.Enqueue(added)
+                   update.cmdGetDly.PerformClick()
+                   update.CmdContinue.PerformClick()
+                   Assert.Equal("TXHOUSTON Weather Station Add dly is completed", Messages.Last())
+               End Sub, folder & "stations.mdb")
+        Dim days() As String = File.ReadAllLines(folder & "txhou.dly")
+        Assert.Equal(365 + 366, days.Length)
+        Assert.StartsWith("  2019   1   1     9    11     1     2   0.5     3", days(0))
+        Assert.StartsWith("  2019   1   2   8.2 20.15  3.19  0.00   0.8  4.49", days(1))
+        Assert.StartsWith("  2020   1   2    10    12     2  0.00   0.6     2", days(366))
+        ' a day the files lack takes its month's means from the station's monthly statistics
+        Dim june As Double = Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JUNE")
+        Assert.Equal(Math.Round(june, 2), Val(Mid(days(365 + 31 + 29 + 31 + 30 + 31 + 14), 21, 6)))
+    End Sub
+
+    <Fact>
+    Public Sub CreateFromAnExistingStationMergesADlyAndAddsTheStation()
+        Dim folder As String = StationTests.Stations()
+        Dim merged As String = WeatherImportTests.Dly(folder, "merge.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00")
+        UI.Run(Sub()
+                   Files.Enqueue(folder & "stations.mdb")
+                   Click(WeatherImportTests.Menu(), "cmdCWS")
+                   Dim add As AddSW = WeatherImport.My.MyProject.Forms.AddSW
+                   add.cboLoc.SelectedItem = "TXHOUSTON"
+                   Files.Enqueue(merged)
+                   add.cmdYes.PerformClick()
+                   Enter(add.txtNewWS, "TXNEW", add.txtDly)
+                   Enter(add.txtDly, "txnew", add.txtNewWS)
+                   add.cmdContinue.PerformClick()
+                   Assert.Equal("Complete Adding Weather Station", Messages.Last())
+               End Sub)
+        Dim days() As String = File.ReadAllLines(folder & "txnew.dly")
+        Assert.Equal(365, days.Length)
+        Assert.StartsWith("  2019   1   1     9    11     1     2   0.5     3", days(0))
+        Assert.Equal("txnew", Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "STATION"))
+        Assert.Equal(29.65, Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "LATITUDE"))
+        Assert.Equal(12, StationTests.Rows(folder & "stations.mdb", "WEATHER_DATA", "TXNEW"))
+        ' the monthly statistics come from the new daily file: January's mean maximum
+        Dim january As Double = days.Take(31).Average(Function(d) Val(Mid(d, 21, 6)))
+        Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXNEW", "JANUARY")), 2)
+    End Sub
+End Class
