@@ -73,4 +73,41 @@ Public Class StationBuildTests
         Dim january As Double = days.Take(31).Average(Function(d) Val(Mid(d, 21, 6)))
         Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXNEW", "JANUARY")), 2)
     End Sub
+
+    <Fact>
+    Public Sub CreateFromTwoYearsOfDaysAddsTheStationAndItsMonthlyFile()
+        Dim folder As String = StationTests.Stations()
+        Dim year2019() As String = File.ReadAllLines(folder & "txhou.dly")
+        Dim twoYears As String = WeatherImportTests.Dly(folder, "two.dly", year2019.Select(Function(d) "  2018" & d.Substring(6)).Concat(year2019).ToArray())
+        ' a year short of a day, or only one year, is not two complete years
+        Dim shortYear As String = WeatherImportTests.Dly(folder, "short.dly", File.ReadAllLines(twoYears).Where(Function(d, i) i <> 40).ToArray())
+        UI.Run(Sub()
+                   Click(WeatherImportTests.Menu(), "cmdCWSDLY")
+                   Dim make As frmWXPM = WeatherImport.My.MyProject.Forms.frmWXPM
+                   For Each refused In {shortYear, folder & "txaus.dly"}
+                       Files.Enqueue(refused)
+                       make.cmdGetDly.PerformClick()
+                       Assert.StartsWith(" to make a Month weather File for new weather station you must have two years of data.", Messages.Last())
+                       Assert.False(make.Panel1.Visible)
+                   Next
+                   Files.Enqueue(twoYears)
+                   make.cmdGetDly.PerformClick()
+                   make.cmdTiger.PerformClick()
+                   Assert.True(WeatherImport.My.MyProject.Forms.frmTigerMap.Visible)
+                   WeatherImport.My.MyProject.Forms.frmTigerMap.cmdClose.PerformClick()
+                   Assert.True(make.Visible)
+                   make.cboSW.SelectedItem = "TXHOUSTON"
+                   make.txtNewWS.Text = "TXTWO"
+                   make.txtDly.Text = "txtwo"
+                   make.cmdContinue.PerformClick()
+                   Assert.Equal("new Weather Station TXTWO Add is Complete", Messages.Last())
+               End Sub, folder & "stations.mdb")
+        Dim days() As String = File.ReadAllLines(folder & "txtwo.dly")
+        Assert.Equal(730, days.Length)
+        Assert.Equal("txtwo", Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXTWO", "STATION"))
+        Assert.Equal("48201", Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXTWO", "FIPS"))
+        Assert.Equal(12, StationTests.Rows(folder & "stations.mdb", "WEATHER_DATA", "TXTWO"))
+        Dim january As Double = days.Take(31).Concat(days.Skip(365).Take(31)).Average(Function(d) Val(Mid(d, 21, 6)))
+        Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXTWO", "JANUARY")), 2)
+    End Sub
 End Class
