@@ -69,6 +69,11 @@ Public Class StationBuildTests
         Assert.Equal("txnew", Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "STATION"))
         Assert.Equal(29.65, Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "LATITUDE"))
         Assert.Equal(12, StationTests.Rows(folder & "stations.mdb", "WEATHER_DATA", "TXNEW"))
+        ' the generator's monthly lines: thirteen, in Write_Weather2Set's order, the shared line twelfth
+        Dim wth() As String = File.ReadAllLines(WeatherImportTests.Installed & "Wth1.DAT").Skip(2).Where(Function(l) l <> "").ToArray()
+        Assert.Equal(13, wth.Length)
+        Assert.Equal(f6_2(Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JANUARY")), wth(0).Substring(0, 6))
+        Assert.Equal(String.Concat(Enumerable.Repeat("  0.00", 12)), wth(10))
         ' the monthly statistics come from the new daily file: January's mean maximum
         Dim january As Double = days.Take(31).Average(Function(d) Val(Mid(d, 21, 6)))
         Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXNEW", "JANUARY")), 2)
@@ -109,5 +114,40 @@ Public Class StationBuildTests
         Assert.Equal(12, StationTests.Rows(folder & "stations.mdb", "WEATHER_DATA", "TXTWO"))
         Dim january As Double = days.Take(31).Concat(days.Skip(365).Take(31)).Average(Function(d) Val(Mid(d, 21, 6)))
         Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXTWO", "JANUARY")), 2)
+    End Sub
+    <Fact>
+    Public Sub MissingDaysAndValuesTakeTheCalendarDaysAverage()
+        Dim folder As String = StationTests.Stations()
+        Dim filled As New Dictionary(Of String, Double())
+        UI.Run(Sub()
+                   Click(WeatherImportTests.Menu(), "cmdCWSDLY")
+                   Dim make As frmWXPM = WeatherImport.My.MyProject.Forms.frmWXPM
+                   MyDatabase.Execute("delete from dly_temp")
+                   Dim days As Dao.Recordset = MyDatabase.OpenRecordset("dly_temp")
+                   ' year, month, day, tmax, tmin, wind
+                   For Each d In {({2018, 1, 1, 10, 0, 2}), ({2018, 1, 3, 14, 0, 4}), ({2019, 1, 1, 999, 0, 999}), ({2019, 1, 2, 12, 0, 3}), ({2020, 1, 2, 16, 0, 5}), ({2020, 1, 1, 30, 40, 6})}
+                       days.AddNew()
+                       days!Year = d(0) : days!Month = d(1) : days!Day = d(2) : days!Tmax = d(3) : days!Tmin = d(4) : days!wind = d(5)
+                       days!SRAD = 10 : days!precip = 0 : days!RHUM = 0.5 : days!CO2 = 0
+                       days.Update()
+                   Next
+                   days.Close()
+                   make.GetAve()
+                   FillAveTbl()
+                   make.FindMissing2()
+                   make.Find999()
+                   days = MyDatabase.OpenRecordset("dly_temp")
+                   Do Until days.EOF
+                       filled(days!Year & "-" & days!Month & "-" & days!Day) = {days!Tmax, days!wind}
+                       days.MoveNext()
+                   Loop
+               End Sub, folder & "stations.mdb")
+        ' every day from the first to the last, once
+        Assert.Equal(365 + 365 + 2, filled.Count)
+        ' 2018-01-02 was missing: January 2's means over the years, 12 and 16 for tmax and 3 and 5 for wind
+        Assert.Equal({14.0, 4.0}, filled("2018-1-2"))
+        ' a 999 takes the day's mean; a maximum below its minimum is left out of the mean
+        Assert.Equal({10.0, 4.0}, filled("2019-1-1"))
+        Assert.Equal({30.0, 6.0}, filled("2020-1-1"))
     End Sub
 End Class

@@ -716,7 +716,7 @@ ErrorHandler:
 
                 If .Fields("wind").Value = 999 Then
                     .Edit()
-                    .Fields("wind").Value = DlyAveTbl.Fields("wind").Value
+                    .Fields("wind").Value = DlyAveTbl.Fields("windA").Value
                     .Update()
                 End If
                 ' A CO2 flagged 999 becomes 0 rather than an average.

@@ -399,7 +399,7 @@ ERR_OUT:
                 End If
                 If !wind = 999 Then
                     .Edit()
-                    !wind = DlyAveTbl!wind
+                    !wind = DlyAveTbl!windA
                     .Update()
                 End If
                 ' CO2 gaps become 0 rather than an average.
