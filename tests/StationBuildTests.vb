@@ -27,7 +27,7 @@ Public Class StationBuildTests
     <Fact>
     Public Sub UpdateAddsTheDaysAndTheGeneratorFillsTheRest()
         Dim folder As String = StationTests.Stations()
-        Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
+        Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00", "  2019   1   2   8.2999.00  3.19  0.00  0.80  4.49", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
         UI.Run(Sub()
                    Click(WeatherImportTests.Menu(), "CmdAddDly")
                    Dim update As frmUpdateWS = WeatherImport.My.MyProject.Forms.frmUpdateWS
@@ -40,7 +40,9 @@ Public Class StationBuildTests
         Dim days() As String = File.ReadAllLines(folder & "txhou.dly")
         Assert.Equal(365 + 366, days.Length)
         Assert.StartsWith("  2019   1   1     9    11     1     2   0.5     3", days(0))
-        Assert.StartsWith("  2019   1   2   8.2 20.15  3.19  0.00   0.8  4.49", days(1))
+        ' a 999 the added file brings takes the month's mean from the generator
+        Dim january As Double = Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JANUARY")
+        Assert.StartsWith("  2019   1   2   8.2" & f6_2(Math.Round(january, 2)) & "  3.19  0.00   0.8  4.49", days(1))
         Assert.StartsWith("  2020   1   2    10    12     2  0.00   0.6     2", days(366))
         ' a day the files lack takes its month's means from the station's monthly statistics
         Dim june As Double = Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JUNE")

@@ -32,15 +32,23 @@ Public Class WeatherImportTests
 
     <Fact>
     Public Sub UnitsAreKeptInUnitsTxtForTheNextStart()
+        Dim file As String = Dly(NewFolder(), "units.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00")
         UI.Run(Sub()
                    Menu().rdUnit2.PerformClick()
-                   Assert.Equal({"English", "1"}, File.ReadAllLines(Installed & "Units.txt"))
+                   Assert.Equal({"English", "1"}, IO.File.ReadAllLines(Installed & "Units.txt"))
+                   ' the next start reads English back, and Edit shows and takes °F
+                   Dim editor As frmEdit = Edit(file)
+                   Assert.Equal("English", Cv(0, 1))
+                   Assert.Equal(77.0, CDbl(editor.DataGridView1.Rows(2).Cells(5).Value))
+                   Type(editor.DataGridView1, 2, 6, "86")
+                   editor.cmdSave.PerformClick()
+                   editor.cmdBack2.PerformClick()
                    Dim again As fMain = Menu()
                    Assert.True(again.rdUnit2.Checked)
-                   Assert.Equal("English", Cv(0, 1))
                    again.rdUnit1.PerformClick()
                End Sub)
-        Assert.Equal({"Metric", "2"}, File.ReadAllLines(Installed & "Units.txt"))
+        Assert.Equal({"Metric", "2"}, IO.File.ReadAllLines(Installed & "Units.txt"))
+        Assert.Equal({"  2020   1   1  10.5    30    15  12.7  0.00  0.00 0.000"}, IO.File.ReadAllLines(file))
     End Sub
 
     <Fact>
@@ -192,7 +200,11 @@ Public Class WeatherImportTests
                    Assert.Contains("Can not be less then 0", Messages(0))
                    Assert.Contains("out of the upper range. do you want to keep it", Messages(1))
                    Assert.Contains("out of the upper range. ", Messages(3))
+                   ' Back without rewrite leaves the file as it was
+                   WeatherImport.My.MyProject.Forms.frmEdit.cmdBack.PerformClick()
+                   Assert.True(WeatherImport.My.MyProject.Forms.frmEdit1.Visible)
                End Sub)
+        Assert.Equal({"  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00"}, IO.File.ReadAllLines(file))
     End Sub
 
     <Fact>
