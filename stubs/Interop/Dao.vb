@@ -157,7 +157,7 @@ Namespace Microsoft.Office.Interop.Access.Dao
                     End While
                 End Using
             End Using
-            If names.Count = 0 Then Err.Raise(3078, "DAO.Database", "The Microsoft Jet database engine cannot find the input table or query '" & table & "'.")
+            If names.Count = 0 Then Err.Raise(3078, "DAO.Database", "Cannot find the input table '" & table & "'.")
             Fields = New Fields(Me)
             Load()
         End Sub
@@ -192,6 +192,12 @@ Namespace Microsoft.Office.Interop.Access.Dao
                 Return indexName
             End Get
             Set(ByVal v As String)
+                If String.Equals(v, indexName, StringComparison.OrdinalIgnoreCase) Then
+                    ' the same order again: the rows are already in it
+                    Forget()
+                    MoveTo(0)
+                    Exit Property
+                End If
                 Dim cols As New List(Of Integer)
                 Using cmd As SqliteCommand = db.Command("PRAGMA index_info(" & Quote(table & "." & v) & ")")
                     Using r As SqliteDataReader = cmd.ExecuteReader()
@@ -201,12 +207,6 @@ Namespace Microsoft.Office.Interop.Access.Dao
                     End Using
                 End Using
                 If cols.Count = 0 Then Err.Raise(3800, "DAO.Recordset", "'" & v & "' is not an index in this table.")
-                If String.Equals(v, indexName, StringComparison.OrdinalIgnoreCase) Then
-                    ' the same order again: the rows are already in it
-                    Forget()
-                    MoveTo(0)
-                    Exit Property
-                End If
                 indexName = v
                 keyCols = cols.ToArray()
                 Load()
