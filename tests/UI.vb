@@ -22,8 +22,7 @@ Friend Module UI
             Dim ready As New ManualResetEvent(False)
             Dim loopThread As New Thread(Sub()
                                              host = New Control()
-                                             host.CreateControl()
-                                             Dim handle = host.Handle
+                                             Dim handle As IntPtr = host.Handle
                                              Ticker = New Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
                                              ready.Set()
                                              Application.Run()

@@ -65,11 +65,11 @@ Namespace Microsoft.Office.Interop.Access.Dao
             End Using
         End Sub
 
-        Public Sub Execute(ByVal Query As String, Optional ByVal Options As Object = Nothing)
+        Public Sub Execute(ByVal Query As String)
             Run(Query)
         End Sub
 
-        Public Function OpenRecordset(ByVal Name As String, Optional ByVal Type As Object = Nothing) As Recordset
+        Public Function OpenRecordset(ByVal Name As String) As Recordset
             Return New Recordset(Me, Name)
         End Function
 
