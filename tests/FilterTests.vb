@@ -31,10 +31,13 @@ Public Class FilterTests
         Dim lines = Convert(Function() Started(Function() New ExCal__cwp.Main()),
             "CS01,01/01/2020,x,x,77,59,x,85,500,3.5,x,x,x,x,x,0.50" & vbCrLf &
             "CS01,01/02/2020,x,x,M,41,x,60,2400,2.0,x,x,x,x,x,T" & vbCrLf &
+            "CS01,02/29/2020,x,x,68,50,x,60,400,2.0,x,x,x,x,x,0" & vbCrLf &
             "CS01,02/30/2020,x,x,70,50,x,60,400,2.0,x,x,x,x,x,0" & vbCrLf)
-        ' °F to °C, inches to mm, langleys to MJ, humidity to a fraction; a missing max is min + 5
+        ' °F to °C, inches to mm, langleys to MJ, humidity to a fraction; a missing max is min + 5;
+        ' 29 February 2020 is kept
         Assert.Equal({"  2020   1   1  21.0 25.00 15.00 12.70  0.85  3.50 0.000",
-                      "  2020   1   2 100.0 10.00  5.00  0.00  0.60  2.00 0.000"}, lines)
+                      "  2020   1   2 100.0 10.00  5.00  0.00  0.60  2.00 0.000",
+                      "  2020   2  29  17.0 20.00 10.00  0.00  0.60  2.00 0.000"}, lines)
     End Sub
 
     <Fact>
@@ -44,11 +47,13 @@ Public Class FilterTests
             "1/2/2020" & vbTab & "25.1" & vbTab & "15.2" & vbTab & "0.5" & vbCrLf &
             "1/1/2020" & vbTab & "xx" & vbTab & "10" & vbTab & "T" & vbCrLf &
             "4/31/2020" & vbTab & "20" & vbTab & "10" & vbTab & "0" & vbCrLf &
+            "2/29/2020" & vbTab & "20" & vbTab & "10" & vbTab & "0" & vbCrLf &
             "1/3/2020" & vbTab & "60" & vbTab & "-55" & vbTab & "60" & vbCrLf)
-        ' cm to mm; out of Valdata's limits is 999; 31 April is dropped
+        ' cm to mm; out of Valdata's limits is 999; 31 April is dropped, 29 February 2020 kept
         Assert.Equal({"  2020   1   1   0.0 15.00 10.00  0.00  0.00  0.00",
                       "  2020   1   2   0.0 25.10 15.20  5.00  0.00  0.00",
-                      "  2020   1   3   0.0999.00999.00999.00  0.00  0.00"}, lines)
+                      "  2020   1   3   0.0999.00999.00999.00  0.00  0.00",
+                      "  2020   2  29   0.0 20.00 10.00  0.00  0.00  0.00"}, lines)
     End Sub
 
     <Fact>
@@ -58,11 +63,14 @@ Public Class FilterTests
             "(yyyy-mm-dd),(in),(F),(F),(%),(MJ),(in),(mph),(mph)" & vbCrLf &
             "2020-01-02,0.1,77,59,65,12.3,0.50,8,12" & vbCrLf &
             "2020-01-01,0.1,68,50,80,10.2,0,10,0" & vbCrLf &
-            "2020-01-03,0.1,x,41,70,9,x,0,0" & vbCrLf)
-        ' the second line is skipped; two wind readings are averaged, mph to m/s
+            "2020-01-03,0.1,x,41,70,9,x,0,0" & vbCrLf &
+            "2020-02-29,0.01,14,-2,80,30,0.00,10,0" & vbCrLf)
+        ' the second line is skipped; two wind readings are averaged, mph to m/s; 29 February
+        ' of a leap year is kept, and a dash after the date is a minus sign
         Assert.Equal({"  2020   1   1   0.4 20.00 10.00  0.00  0.80  4.47 0.000",
                       "  2020   1   2   0.5 25.00 15.00 12.70  0.65  4.47 0.000",
-                      "  2020   1   3   0.4 10.00  5.00999.00  0.70  0.00 0.000"}, lines)
+                      "  2020   1   3   0.4 10.00  5.00999.00  0.70  0.00 0.000",
+                      "  2020   2  29   1.3-10.00-18.89  0.00  0.80  4.47 0.000"}, lines)
     End Sub
 
     <Fact>

@@ -222,6 +222,7 @@ Public Class Main
                     ' CkMyDate only ever sets GoodDate to False, so it must be reset to True
                     ' before each call.
                     GoodDate = True
+                    LeapY = tyear Mod 4 = 0 And (tyear Mod 100 <> 0 Or tyear Mod 400 = 0)
                     CkMyDate(tmon, Tday)
                     If GoodDate = False Then
                         Continue Do

@@ -198,6 +198,7 @@ GetNextChar:
                 If IsNumeric(smon) Then tmon = CInt(smon)
                 If IsNumeric(sday) Then Tday = CInt(sday)
                 GoodDate = True
+                LeapY = tyear Mod 4 = 0 And (tyear Mod 100 <> 0 Or tyear Mod 400 = 0)
                 CkMyDate(tmon, Tday)
                 If GoodDate = False Then GoTo Nextline
                 'solar radiation

@@ -160,11 +160,11 @@ Public Class Main
             For CharPos = 1 To Len(Climateline)    ' Loop over the string.
                 CharB = Mid$(Climateline, CharPos, 1)
 
-                ' Both the comma and the dash advance the field index. A date such as
-                ' year-month-day therefore fills fields 0 to 2 before the comma-separated values.
+                ' The comma advances the field index, and so does a dash within the date, so
+                ' year-month-day fills fields 0 to 2. A later dash is a value's minus sign.
                 If Asc(CharB) = 44 Then ' comma is present; bump field index
                     Y = Y + 1
-                ElseIf Asc(CharB) = 45 Then
+                ElseIf Asc(CharB) = 45 And Y < 2 Then
                     Y = Y + 1                ' dash character
                 Else
                     If Y < 0 Then GoTo Endofthe_For ' negative date reject
@@ -213,6 +213,7 @@ Endofthe_For:
             ' CkMyDate only ever sets GoodDate to False, so it has to be reset for every row.
             GoodDate = True
 
+            LeapY = tyear Mod 4 = 0 And (tyear Mod 100 <> 0 Or tyear Mod 400 = 0)
             CkMyDate(tmon, Tday)
             If GoodDate = False Then GoTo Endofthe_While
             If tyear2 = tyear And tmon2 = tmon And Tday2 = Tday Then GoTo Endofthe_While ' rejects form of duplicate data???
