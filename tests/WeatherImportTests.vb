@@ -55,8 +55,8 @@ Public Class WeatherImportTests
     Public Sub ExcelTextInFahrenheitAndInchesBecomesADly()
         Dim folder As String = NewFolder()
         File.WriteAllText(folder & "excel.txt", "Year" & vbTab & "Month" & vbTab & "Day" & vbTab & "SRAD" & vbTab & "Tmax" & vbTab & "Tmin" & vbTab & "Precip" & vbCrLf &
-                          "2020" & vbTab & "1" & vbTab & "2" & vbTab & "12" & vbTab & "68" & vbTab & "50" & vbTab & "0" & vbTab & "65" & vbTab & "3.5" & vbCrLf &
-                          "2020" & vbTab & "1" & vbTab & "1" & vbTab & "10.5" & vbTab & "77" & vbTab & "59" & vbTab & "0.5" & vbCrLf &
+                          "2020" & vbTab & "1" & vbTab & "2" & vbTab & "12" & vbTab & "68" & vbTab & "50" & vbTab & "" & vbTab & "65" & vbTab & "3.5" & vbTab & "410" & vbCrLf &
+                          "2020" & vbTab & "1" & vbTab & "1" & vbTab & "10.5" & vbTab & "77" & vbTab & "" & vbTab & "0.5" & vbCrLf &
                           "2020" & vbTab & "2" & vbTab & "30" & vbTab & "10" & vbTab & "77" & vbTab & "59" & vbTab & "0.5" & vbCrLf)
         UI.Run(Sub()
                    Click(Menu(), "cmdExcel")
@@ -67,16 +67,17 @@ Public Class WeatherImportTests
                    Files.Enqueue(folder & "new.dly")
                    units.cmdCont.PerformClick()
                End Sub, folder & "excel.txt")
-        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10  0.00    65   3.5 0.000"}, File.ReadAllLines(folder & "new.dly"))
+        ' a blank Tmin or precip stays the missing marker 999 through the unit change
+        Assert.Equal({"  2020   1   1  10.5    25   999  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10   999    65   3.5   410"}, File.ReadAllLines(folder & "new.dly"))
     End Sub
 
     <Fact>
     Public Sub CombineKeepsTheFirstFilesDaysAndAddsTheOthers()
         Dim folder As String = NewFolder()
-        Dim first As String = Dly(folder, "first.dly", "  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   3    11    21    11     0     0     0")
+        Dim first As String = Dly(folder, "first.dly", "  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   3    11    21    11     0     0     0   420")
         Dim second As String = Dly(folder, "second.dly", "  2020   1   1     1     2     3     4     5     6", "  2020   1   2    12    20    10  0.00    65   3.5 0.000")
         UI.Run(Sub() Click(Menu(), "cmdCombine"), first, second)
-        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10  0.00    65   3.5 0.000", "  2020   1   3    11    21    11  0.00  0.00  0.00 0.000"}, File.ReadAllLines(second))
+        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10  0.00    65   3.5 0.000", "  2020   1   3    11    21    11  0.00  0.00  0.00   420"}, File.ReadAllLines(second))
     End Sub
 
     ''' <summary>Opens a .dly for editing from the menu: Edit/Check, then the .dly button.</summary>
@@ -89,19 +90,20 @@ Public Class WeatherImportTests
 
     <Fact>
     Public Sub AnEditSavedIsRewrittenToTheDly()
-        Dim file As String = Dly(NewFolder(), "edit.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00", "  2020   1   2  12.0 20.00 10.00  0.00 65.00  3.50")
+        Dim file As String = Dly(NewFolder(), "edit.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00   400", "  2020   1   2  12.0 20.00 10.00  0.00 65.00  3.50")
         UI.Run(Sub()
                    Dim editor As frmEdit = Edit(file)
                    Assert.Equal(4, editor.DataGridView1.Rows.Count)
                    Assert.Equal(25.0, CDbl(editor.DataGridView1.Rows(2).Cells(5).Value))
-                   Type(editor.DataGridView1, 3, 6, "30")
+                   Type(editor.DataGridView1, 3, 6, "23.45")
                    Type(editor.DataGridView1, 3, 10, "2.5")
-                   Assert.Equal("30 2.5 True", DelArray(6, 3) & " " & DelArray(10, 3) & " " & editor.cmdSave.Visible)
+                   Assert.Equal("23.45 2.5 True", DelArray(6, 3) & " " & DelArray(10, 3) & " " & editor.cmdSave.Visible)
                    editor.cmdSave.PerformClick()
-                   Assert.Equal(30.0, CDbl(editor.DataGridView1.Rows(3).Cells(5).Value))
+                   Assert.Equal(23.45, CDbl(editor.DataGridView1.Rows(3).Cells(5).Value))
                    editor.cmdBack2.PerformClick()
                End Sub)
-        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2020   1   2    12    30    10   2.5    65   3.5 0.000"}, IO.File.ReadAllLines(file))
+        ' a metric Tmax keeps its decimals, and the CO2 of the day not edited is written again
+        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00   400", "  2020   1   2    12 23.45    10   2.5    65   3.5 0.000"}, IO.File.ReadAllLines(file))
     End Sub
 
     <Fact>
@@ -115,8 +117,8 @@ Public Class WeatherImportTests
                    editor.cmdBack2.PerformClick()
                End Sub)
         Assert.Equal({"  2020   2  28  10.5    25    15  12.7  0.00  0.00 0.000",
-                      "  2020   2  29   999   999   999   999   999   999 0.000",
-                      "  2020   3   1   999   999   999   999   999   999 0.000",
+                      "  2020   2  29   999   999   999   999   999   999   999",
+                      "  2020   3   1   999   999   999   999   999   999   999",
                       "  2020   3   2    12    20    10  0.00    65   3.5 0.000"}, IO.File.ReadAllLines(file))
     End Sub
 
@@ -139,7 +141,7 @@ Public Class WeatherImportTests
                    Assert.Equal(4, editor.DataGridView1.Rows.Count)
                    editor.cmdBack2.PerformClick()
                End Sub)
-        Assert.Equal({"  2021   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2021   1   2   999   999   999   999   999   999 0.000"}, IO.File.ReadAllLines(file))
+        Assert.Equal({"  2021   1   1  10.5    25    15  12.7  0.00  0.00 0.000", "  2021   1   2   999   999   999   999   999   999   999"}, IO.File.ReadAllLines(file))
     End Sub
 
     ''' <summary>The processes whose command line names the program.</summary>
@@ -180,7 +182,11 @@ Public Class WeatherImportTests
             Threading.Thread.Sleep(100)
         Next
         Assert.NotEmpty(started)
-        started.ForEach(Sub(id) Process.GetProcessById(id).Kill())
+        ' a filter that cannot load what lies beside it ends in its Load; a started one stays open
+        Threading.Thread.Sleep(3000)
+        Dim stillRunning As List(Of Integer) = Running("NOAAFIlter.exe")
+        stillRunning.ForEach(Sub(id) Process.GetProcessById(id).Kill())
+        Assert.Equal(started, stillRunning)
     End Sub
 
     <Fact>

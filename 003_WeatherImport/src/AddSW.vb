@@ -1328,33 +1328,31 @@ ErrorHandler:
 
                 outRhum = f6_2(Val(.Fields("RHUM").Value))
                 outWind = f6_2(Val(.Fields("wind").Value))
-                If Val(.Fields("CO2").Value) = 0 Then
-                    co2sum = Val(.Fields("CO2").Value)
-                    Dim testData As String
+                co2sum = Val(.Fields("CO2").Value)
+                Dim testData As String
+                testData = co2sum
+                X = Len(testData)
+
+                co2sum = Val(.Fields("CO2").Value)
+                If X > 6 Then
+                    ' it is to long, round it to 2 places
+                    co2sum = Math.Round(co2sum, 2)
                     testData = co2sum
                     X = Len(testData)
-
-                    co2sum = Val(.Fields("CO2").Value)
-                    If X > 6 Then
-                        ' it is to long, round it to 2 places
-                        co2sum = Math.Round(co2sum, 2)
-                        testData = co2sum
-                        X = Len(testData)
-                    End If
-                    If X > 6 Then
-                        ' it is to long, round it to 1 place
-                        co2sum = Math.Round(co2sum, 1)
-                        testData = co2sum
-                        X = Len(testData)
-                    End If
-                    If X > 6 Then
-                        ' it is to long, round it to a whole number
-                        co2sum = Math.Round(co2sum, 0)
-                        testData = co2sum
-                        X = Len(testData)
-                    End If
-                    outCO2 = f6_3(co2sum)
                 End If
+                If X > 6 Then
+                    ' it is to long, round it to 1 place
+                    co2sum = Math.Round(co2sum, 1)
+                    testData = co2sum
+                    X = Len(testData)
+                End If
+                If X > 6 Then
+                    ' it is to long, round it to a whole number
+                    co2sum = Math.Round(co2sum, 0)
+                    testData = co2sum
+                    X = Len(testData)
+                End If
+                outCO2 = f6_3(co2sum)
                 buffer = ""
                 buffer = outYer & outMon & outDay & outSrad & outTmax & outTmin & outPrecip & outRhum & outWind & outCO2
                 ' Write adds no line ending, so carriage return and line feed are appended by

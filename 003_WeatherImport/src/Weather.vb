@@ -463,32 +463,30 @@ ErrBlk:
                 End If
                 myrhum = f6_2(Val(.Fields("RHUM").Value))
                 mywind = f6_2(Val(.Fields("wind").Value))
-                If Val(.Fields("CO2").Value) = 0 Then
-                    Rtemp = Val(.Fields("CO2").Value)
+                Rtemp = Val(.Fields("CO2").Value)
+                X = Len(Rtemp)
+
+                Rain = Val(.Fields("CO2").Value)
+
+                ' Rounding goes from 2 to 1 to 0 decimals, stopping as soon as the text fits
+                ' in 6 characters.
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 2)
+                    Rtemp = CStr(Rain)
                     X = Len(Rtemp)
-
-                    Rain = Val(.Fields("CO2").Value)
-
-                    ' Rounding goes from 2 to 1 to 0 decimals, stopping as soon as the text fits
-                    ' in 6 characters.
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 2)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 1)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 0)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-                    myCO2 = f6_3(Rain)
                 End If
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 1)
+                    Rtemp = CStr(Rain)
+                    X = Len(Rtemp)
+                End If
+
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 0)
+                    Rtemp = CStr(Rain)
+                    X = Len(Rtemp)
+                End If
+                myCO2 = f6_3(Rain)
                 buffer = ""
                 buffer = mydmY & mydmM & mydmD & mysrad & myTmax & myTmin & myPrecip & myrhum & mywind & myCO2
 
@@ -507,7 +505,8 @@ ErrBlk:
 
     ''' <summary>
     ''' Converts Tmax and Tmin in place from Fahrenheit to Celsius, as the .dly stores them. Each run
-    ''' converts the stored values again, so it must run only once on Fahrenheit data.
+    ''' converts the stored values again, so it must run only once on Fahrenheit data. The
+    ''' missing marker 999 is left as it is.
     ''' </summary>
     Sub Changetemp()
 
@@ -518,8 +517,8 @@ ErrBlk:
             .Index = "date"
             Do Until .EOF
                 .Edit()
-                .Fields("Tmax").Value = FarenToCent(.Fields("Tmax").Value)
-                .Fields("Tmin").Value = FarenToCent(.Fields("Tmin").Value)
+                If .Fields("Tmax").Value <> 999 Then .Fields("Tmax").Value = FarenToCent(.Fields("Tmax").Value)
+                If .Fields("Tmin").Value <> 999 Then .Fields("Tmin").Value = FarenToCent(.Fields("Tmin").Value)
                 .Update()
                 .MoveNext()
             Loop
@@ -537,8 +536,9 @@ ErrBlk:
             .Index = "date"
             Do Until .EOF
                 .Edit()
-                ' Inches to mm, rounded to 2 decimals. Example: 0.5 in gives 12.7 mm.
-                .Fields("precip").Value = Math.Round(.Fields("precip").Value * 25.3999996185303, 2)
+                ' Inches to mm, rounded to 2 decimals. Example: 0.5 in gives 12.7 mm. A 999
+                ' missing marker is left as it is.
+                If .Fields("precip").Value <> 999 Then .Fields("precip").Value = Math.Round(.Fields("precip").Value * 25.3999996185303, 2)
                 .Update()
                 .MoveNext()
             Loop
@@ -627,29 +627,27 @@ ErrBlk:
                 End If
                 myrhum = f6_2(Val(.Fields("RHUM").Value))
                 mywind = f6_2(Val(.Fields("wind").Value))
-                If Val(.Fields("CO2").Value) = 0 Then
-                    Rtemp = Val(.Fields("CO2").Value)
+                Rtemp = Val(.Fields("CO2").Value)
+                X = Len(Rtemp)
+
+                Rain = Val(.Fields("CO2").Value)
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 2)
+                    Rtemp = CStr(Rain)
                     X = Len(Rtemp)
-
-                    Rain = Val(.Fields("CO2").Value)
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 2)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 1)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-
-                    If X > 6 Then
-                        Rain = Math.Round(Rain, 0)
-                        Rtemp = CStr(Rain)
-                        X = Len(Rtemp)
-                    End If
-                    myCO2 = f6_3(Rain)
                 End If
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 1)
+                    Rtemp = CStr(Rain)
+                    X = Len(Rtemp)
+                End If
+
+                If X > 6 Then
+                    Rain = Math.Round(Rain, 0)
+                    Rtemp = CStr(Rain)
+                    X = Len(Rtemp)
+                End If
+                myCO2 = f6_3(Rain)
                 buffer = ""
                 buffer = mydmY & mydmM & mydmD & mysrad & myTmax & myTmin & myPrecip & myrhum & mywind & myCO2
 

@@ -26,8 +26,9 @@ Public Class fMain
         Dim buffer2 As String, buffer3 As String
         Me.CenterToScreen()
         Globle.WPath = My.Application.Info.DirectoryPath
-        ' Every path below is built by plain concatenation, so WPath must end in a backslash.
-        Globle.WPath = Globle.WPath + "\"
+        ' Every path below is built by plain concatenation, so WPath must end in the platform's
+        ' path separator.
+        Globle.WPath = Globle.WPath + IO.Path.DirectorySeparatorChar
 
         ' The working copy is deleted and copied fresh from Databases on every start, so nothing
         ' left in dly_temp from an earlier run survives. CopyTo does not overwrite, which is why

@@ -680,7 +680,7 @@ ErrHand:
                         .Update()
                      Else
                         .Edit()
-                        .Fields("Tmax").Value = Math.Round(DelArray(6, i))
+                        .Fields("Tmax").Value = Math.Round(DelArray(6, i), 4)
                         .Update()
                      End If
                   End If
@@ -698,7 +698,7 @@ ErrHand:
                         .Update()
                      Else
                         .Edit()
-                        .Fields("Tmin").Value = Math.Round(DelArray(8, i))
+                        .Fields("Tmin").Value = Math.Round(DelArray(8, i), 4)
                         .Update()
                      End If
                   End If
