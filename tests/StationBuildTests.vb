@@ -52,7 +52,10 @@ Public Class StationBuildTests
     <Fact>
     Public Sub CreateFromAnExistingStationMergesADlyAndAddsTheStation()
         Dim folder As String = StationTests.Stations()
-        Dim merged As String = WeatherImportTests.Dly(folder, "merge.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00")
+        ' nothing left by an earlier generator run stands in for the files this job writes
+        File.Delete(WeatherImportTests.Installed & "WindA.DAT")
+        File.Delete(WeatherImportTests.Installed & "EPIC3050.DLY")
+        Dim merged As String = WeatherImportTests.Dly(folder, "merge.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00", "  2020   1   1   8.0 12.00  2.00  0.00  0.60  2.00", "  2020   1   2   8.2999.00  3.19  0.00  0.80  4.49")
         UI.Run(Sub()
                    Files.Enqueue(folder & "stations.mdb")
                    Click(WeatherImportTests.Menu(), "cmdCWS")
@@ -66,8 +69,13 @@ Public Class StationBuildTests
                    Assert.Equal("Complete Adding Weather Station", Messages.Last())
                End Sub)
         Dim days() As String = File.ReadAllLines(folder & "txnew.dly")
-        Assert.Equal(365, days.Length)
+        Assert.Equal(365 + 366, days.Length)
         Assert.StartsWith("  2019   1   1     9    11     1     2   0.5     3", days(0))
+        ' the generator fills the 999 and the days the files lack with the station's January means
+        Dim tmx As String = f6_2(Math.Round(Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JANUARY"), 2))
+        Assert.StartsWith("  2020   1   2   8.2" & tmx & "  3.19  0.00   0.8  4.49", days(366))
+        Assert.Equal("  2020   1   3", days(367).Substring(0, 14))
+        Assert.Equal(tmx, days(367).Substring(20, 6))
         Assert.Equal("txnew", Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "STATION"))
         Assert.Equal(29.65, Value(folder & "stations.mdb", "WEATHER_LIST", "LOOKUP", "TXNEW", "LATITUDE"))
         Assert.Equal(12, StationTests.Rows(folder & "stations.mdb", "WEATHER_DATA", "TXNEW"))
@@ -76,8 +84,8 @@ Public Class StationBuildTests
         Assert.Equal(13, wth.Length)
         Assert.Equal(f6_2(Value(folder & "stations.mdb", "WEATHER_DATA", "FIELD_NAME", "TMX", "JANUARY")), wth(0).Substring(0, 6))
         Assert.Equal(String.Concat(Enumerable.Repeat("  0.00", 12)), wth(10))
-        ' the monthly statistics come from the new daily file: January's mean maximum
-        Dim january As Double = days.Take(31).Average(Function(d) Val(Mid(d, 21, 6)))
+        ' the monthly statistics come from the new daily file: the Januaries' mean maximum
+        Dim january As Double = days.Where(Function(d) Mid(d, 7, 4) = "   1").Average(Function(d) Val(Mid(d, 21, 6)))
         Assert.Equal(Math.Round(january, 2), CDbl(Value(folder & "stations.mdb", "WEATHER_DATA", "LOOKUP", "TXNEW", "JANUARY")), 2)
     End Sub
 

@@ -495,12 +495,15 @@ ErrorHandler:
 
         Numyear = (LYear - FYear) + 1
         ' WrightSite needs Numyear and FYear set above. The file it writes names Ep3456.wh1, which
-        ' WriteDirtyFile produces next. Both files are written before runWXGN is called.
+        ' WriteDirtyFile produces next. Both files are written before runWXGN is called, and the
+        ' generator's EPIC3050.DLY is read back into dly_temp before the .dly is written.
         WrightSite()
         wait(100)
         WriteDirtyFile()
         runWXGN()
         wait(300)
+        importfilename2 = WPath & "EPIC3050.DLY"
+        ReadWxgnFile()
         Exportfilename = DLYPath & NewWSX & ".dly"
         Wyofilename = WPath & "Wyoming.DLY"
         wait(100)
@@ -878,8 +881,10 @@ ErrorHandler:
             strmRead1.Close()
             .Close()
         End With
-        ' Write_Weather2Set seeks WEATHER_DATA by SWnamed, which the loop above sets.
+        ' Write_Weather2Set seeks WEATHER_DATA by SWnamed, and Write_WindSet seeks Wind Data by
+        ' WindSX; the loop above sets both.
         Write_Weather2Set()
+        Write_WindSet()
 
 
     End Sub
