@@ -103,7 +103,7 @@ Public Class Main
                 tyear = CInt(Mid(sdate, 1, 4))
                 tmon = CInt(Mid(sdate, 5, 2))
                 Tday = CInt(Mid(sdate, 7, 2))
-                LeapY = Date.IsLeapYear(tyear)
+                LeapY = tyear Mod 4 = 0 And (tyear Mod 100 <> 0 Or tyear Mod 400 = 0)
                 GoodDate = True
                 CkMyDate(tmon, Tday)
                 If GoodDate = False Then Continue Do
