@@ -71,6 +71,9 @@ Public Class FilterTests
                       "  2020   1   2   0.5 25.00 15.00 12.70  0.65  4.47 0.000",
                       "  2020   1   3   0.4 10.00  5.00999.00  0.70  0.00 0.000",
                       "  2020   2  29   1.3-10.00-18.89  0.00  0.80  4.47 0.000"}, lines)
+        ' a file with no day in it fails in Valdata and is not reported as imported
+        Assert.Null(Convert(Function() Started(Function() New TexasEtFilter.Main()), "Date,PET,MaxTemp" & vbCrLf & "(yyyy-mm-dd),(in),(F)" & vbCrLf))
+        Assert.DoesNotContain(Messages, Function(m) m.Contains("SUCCESSFULLY"))
     End Sub
 
     <Fact>

@@ -150,6 +150,7 @@ Public Class Main
         '------------------------------------------------------------------------------------------------------------------------------
         Qg = 0
         Qt = 0
+        tyear2 = 0
         objReader2 = File.OpenText(importfilename)
         With DlyTbl
 
@@ -158,6 +159,7 @@ Public Class Main
             Do While objReader2.Peek <> -1
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then
                         Qt = 0
@@ -228,6 +230,9 @@ Public Class Main
                         Continue Do
                     End If
                     If tyear2 = tyear AndAlso tmon2 = tmon AndAlso Tday2 = Tday Then Continue Do
+                    tyear2 = tyear
+                    tmon2 = tmon
+                    Tday2 = Tday
                     '---------------------------------------------------------------------------------------------------------------------------------
                     If IsNumeric(ssrad) Then
                         tsrad = ssrad
@@ -326,12 +331,14 @@ Public Class Main
 
         End With
         DlyTbl = Nothing
+        FoundMdb = True
         Valdata()
 
-        WriteflatfileTb()
-        MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename, MsgBoxStyle.Information)
+        If FoundMdb Then WriteflatfileTb()
+        If FoundMdb Then MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename, MsgBoxStyle.Information)
         Exit Sub
 filterclimerr:
+        If objReader2 IsNot Nothing Then objReader2.Close()
         ' One error number is reported as a cancel, and any other error number as a failure.
         If Err.Number() = 32755 Then
             MsgBox("The import climate operation has been canceled", MsgBoxStyle.Information, MyApTitle & " from:  Climatolfilter1")
@@ -455,6 +462,7 @@ mainA_CkMyDate_Err:
             Do While .EOF <> True
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then
                         Qt = 0
@@ -535,6 +543,7 @@ mainA_CkMyDate_Err:
 
         Exit Sub
 mainA_ValdataCC_Err:
+        FoundMdb = False
         MsgBox(" The import climate operation has been Error out It did not complete the operation. The txt. File selected has no date in it or is not compatible to the selected filter")
         Err.Clear()
 
@@ -565,11 +574,12 @@ mainA_ValdataCC_Err:
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         Dim mytbl = DlyTbl
         With mytbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do While .EOF <> True
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then
                         Qt = 0
@@ -611,11 +621,12 @@ mainA_ValdataCC_Err:
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         mytbl = DlyTbl
         With mytbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do While .EOF <> True
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then
                         Qt = 0
@@ -689,6 +700,7 @@ mainA_ValdataCC_Err:
         Exit Sub
 writeflatfiletbErr:
         FoundMdb = False
+        If mysg1 IsNot Nothing Then mysg1.Close()
         MsgBox(Err.Description & " mainA_writflatfiletb")
         Err.Clear()
     End Sub

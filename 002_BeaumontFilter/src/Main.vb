@@ -136,6 +136,7 @@ Public Class Main
             Do Until sr.Peek() = -1
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     ' Qt wraps from 101 back to 0, which keeps it inside the progress bar's
                     ' default range of 0 to 100.
@@ -278,11 +279,13 @@ Nextdataline:
             .Close()
         End With
         DlyTbl = Nothing
+        FoundMdb = True
         Call Valdata()
-        Call WriteflatfileTb()
-        MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename)
+        If FoundMdb Then Call WriteflatfileTb()
+        If FoundMdb Then MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename)
         Exit Sub
 getfile:
+        If sr IsNot Nothing Then sr.Close()
         ' Error 32755 is reported as a cancel. Any other error shows its description, and the
         ' remaining steps are skipped.
         If Err.Number = 32755 Then
@@ -336,6 +339,7 @@ mainA_CkMyDate:
             Do Until .EOF
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then Qt = 0
                     ProgressBar1.Value = Qt
@@ -384,6 +388,7 @@ mainA_CkMyDate:
 ' An empty staging table makes MoveFirst raise an error, which lands here. That is why the message
 ' speaks of a file with no data.
 mainA_valdat:
+        FoundMdb = False
         MsgBox(" The import climate operation has been Error out It did not complete the operation. The txt. File selected has no date in it or is not compatible to the selected filter")
         Err.Clear()
     End Sub
@@ -417,11 +422,12 @@ mainA_valdat:
         Dim objWriter As New System.IO.StreamWriter(Exportfilename)
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 Qg = Qg + 1
                 If Qg = 2 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then Qt = 0
                     ProgressBar1.Value = Qt
@@ -445,11 +451,11 @@ mainA_valdat:
         'open check/war file
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         With DlyTbl
-            .MoveFirst()
+            .Index = "date"
             '             "Ra-Solar_radiation   Ma-max_Temp  Mi-min_Temp  PRE-total_precip   Rh-rela_humidity            WN-wind_speed     C02
             s5 = "########################################################################################################################"
             s5 = "year mon day   Ra    Ma     Mi        PRE Rh  WN      C02"
-            .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 iyear = CInt(.Fields("Year").Value)
                 iday = CInt(.Fields("Day").Value)
@@ -522,6 +528,7 @@ nextrecord:
         Exit Sub
 mainA_writflatfiletb:
         FoundMdb = False
+        If objWriter IsNot Nothing Then objWriter.Close()
         MsgBox(Err.Description + " mainA_writflatfiletb")
         Err.Clear()
     End Sub

@@ -88,7 +88,7 @@ Module GlobalVariables
                 f6_1 = " " + f6_1
             Next
         End If
-        If X < 6 Then
+        If X > 6 Then
             f6_1 = Left(f6_1, 6)
         End If
 

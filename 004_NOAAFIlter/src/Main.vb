@@ -88,6 +88,7 @@ Public Class Main
             Do Until sr.Peek() = -1
                 Qg = Qg + 1
                 If Qg = 5 Then
+                    Qg = 0
                     Qt = Qt + 1
                     If Qt = 101 Then Qt = 0
                     ProgressBar1.Value = Qt
@@ -134,11 +135,13 @@ Public Class Main
         End With
         sr.Close()
         DlyTbl = Nothing
+        FoundMdb = True
         Call Valdata()
-        Call WriteflatfileTb()
-        MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename)
+        If FoundMdb Then Call WriteflatfileTb()
+        If FoundMdb Then MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename)
         Exit Sub
 getfile:
+        If sr IsNot Nothing Then sr.Close()
         If Err.Number = 32755 Then
             MsgBox("The import climate operation has been canceled", MsgBoxStyle.Information, MyApTitle & " from:  Climatolfilter1")
         Else
@@ -184,6 +187,7 @@ getfile:
         DlyTbl = Nothing
         Exit Sub
 mainA_valdat:
+        FoundMdb = False
         MsgBox(" The import climate operation has been Error out It did not complete the operation. The txt. File selected has no date in it or is not compatible to the selected filter")
         Err.Clear()
     End Sub
@@ -211,6 +215,8 @@ mainA_valdat:
         ProgressBar1.Visible = False
         Exit Sub
 mainA_writflatfiletb:
+        FoundMdb = False
+        If objWriter IsNot Nothing Then objWriter.Close()
         MsgBox(Err.Description + " mainA_writflatfiletb")
         Err.Clear()
     End Sub

@@ -121,6 +121,7 @@ Public Class Main
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         Qg = 0
         Qt = 0
+        tyear2 = 0
 
         objReader = File.OpenText(importfilename)
         Dim CharPos As Integer
@@ -133,6 +134,7 @@ Public Class Main
         While objReader.Peek <> -1
             Qg = Qg + 1
             If Qg = 5 Then
+                Qg = 0
                 Qt = Qt + 1
                 ' Qt wraps back to 0 after 100 so the progress bar value stays within 0 to 100.
                 If Qt = 101 Then
@@ -217,6 +219,9 @@ Endofthe_For:
             CkMyDate(tmon, Tday)
             If GoodDate = False Then GoTo Endofthe_While
             If tyear2 = tyear And tmon2 = tmon And Tday2 = Tday Then GoTo Endofthe_While ' rejects form of duplicate data???
+            tyear2 = tyear
+            tmon2 = tmon
+            Tday2 = Tday
 
             ' CInt rounds the solar reading to a whole number, and non-numeric text gives 0.
             If IsNumeric(ssrad) = True Then tsrad = CInt(ssrad) Else tsrad = 0
@@ -301,8 +306,8 @@ Endofthe_For:
             ck2 = CStr(twv2)
             If ck = "" Then twv = 0
             If ck2 = "" Then twv2 = 0
-            ' When both wind readings are zero, Wind_Speed is left unset. WriteflatfileTb later
-            ' replaces the resulting Null with 0.
+            ' When both wind readings are zero, Wind_Speed is left unset and keeps the table's
+            ' default of 0.
             If twv = 0 And twv2 = 0 Then GoTo bypass
             If twv = 0 Then
                 ' Wind is scaled by 0.4469 to metres per second, so 10 gives 4.47 after rounding.
@@ -335,11 +340,13 @@ Endofthe_While:
 
         rsD.Close()
         rsD = Nothing
+        FoundMdb = True
         Call Valdata()
-        Call WriteflatfileTb()  ' writes a flat tb4art file from mdb
-        MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename, MsgBoxStyle.Information)
+        If FoundMdb Then Call WriteflatfileTb()  ' writes a flat tb4art file from mdb
+        If FoundMdb Then MsgBox(importfilename & " has been SUCCESSFULLY IMPORTED as  " & Exportfilename, MsgBoxStyle.Information)
         Exit Sub
 10:
+        If objReader IsNot Nothing Then objReader.Close()
         ' Error 32755 is reported as a user cancel, and every other error is shown with its
         ' description.
         If Err.Number = 32755 Then
@@ -439,6 +446,7 @@ theend:
         Do Until rsD1.EOF
             Qg = Qg + 1
             If Qg = 5 Then
+                Qg = 0
                 Qt = Qt + 1
                 If Qt = 101 Then
                     Qt = 0
@@ -486,6 +494,7 @@ theend:
 
         Exit Sub
 10:
+        FoundMdb = False
         MsgBox(" The import climate operation has been Error out It did not complete the operation. The txt. File selected has no date in it or is not compatible to the selected filter")
         Err.Clear()
     End Sub
@@ -506,12 +515,13 @@ theend:
 
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         Dim rsT As dao.Recordset = DlyTbl
-        rsT.MoveFirst()
         rsT.Index = "date"
+        rsT.MoveFirst()
         '  if nulls  (blanks) exists in a field these settings replace them so processing does not crash
         Do Until rsT.EOF ' fixes issues like no solar_rad to a value used later to provide a dly file
             Qg = Qg + 1
             If Qg = 2 Then
+                Qg = 0
                 Qt = Qt + 1
                 If Qt = 101 Then
                     Qt = 0
@@ -537,8 +547,8 @@ theend:
 
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
         Dim rsT2 As dao.Recordset = DlyTbl
-        rsT2.MoveFirst()
         rsT2.Index = "date" ' sort by date
+        rsT2.MoveFirst()
         Dim daytest As Integer, monthtest3 As Integer
         Do While rsT2.EOF = False
 
@@ -612,6 +622,7 @@ theend:
         Exit Sub
 10:
         FoundMdb = False
+        If objWriter IsNot Nothing Then objWriter.Close()
         MsgBox(Err.Description & " mainA_writflatfiletb")
         Err.Clear()
 
