@@ -27,13 +27,20 @@ Public Class StationBuildTests
     <Fact>
     Public Sub UpdateAddsTheDaysAndTheGeneratorFillsTheRest()
         Dim folder As String = StationTests.Stations()
-        Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00", "  2019   1   2   8.2999.00  3.19  0.00  0.80  4.49", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
+        Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00   400", "  2019   1   2   8.2999.00  3.19  0.00  0.80  4.49", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
         UI.Run(Sub()
                    Click(WeatherImportTests.Menu(), "CmdAddDly")
                    Dim update As frmUpdateWS = WeatherImport.My.MyProject.Forms.frmUpdateWS
+                   ' a station whose daily file holds a blank line is refused with a message
+                   File.AppendAllLines(folder & "txaus.dly", {"", "  2019  12  31   8.2 20.15  3.19  0.00  0.80  4.49"})
+                   update.cboSW.SelectedItem = "TXAUSTIN"
+                   Assert.Single(Messages)
+                   Assert.False(update.cmdGetDly.Visible)
                    update.cboSW.SelectedItem = "TXHOUSTON"
                    Files.Enqueue(added)
                    update.cmdGetDly.PerformClick()
+                   ' a day without CO2 after one with it is written to the generator without CO2
+                   Assert.Equal(50, File.ReadAllLines(WeatherImportTests.Installed & "Ep3456.wh1")(1).Length)
                    update.CmdContinue.PerformClick()
                    Assert.Equal("TXHOUSTON Weather Station Add dly is completed", Messages.Last())
                End Sub, folder & "stations.mdb")
@@ -60,6 +67,10 @@ Public Class StationBuildTests
                    Files.Enqueue(folder & "stations.mdb")
                    Click(WeatherImportTests.Menu(), "cmdCWS")
                    Dim add As AddSW = WeatherImport.My.MyProject.Forms.AddSW
+                   ' a station whose daily file is missing is refused with a message
+                   File.Delete(folder & "txaus.dly")
+                   add.cboLoc.SelectedItem = "TXAUSTIN"
+                   Assert.StartsWith("Could not find file", Messages.Single())
                    add.cboLoc.SelectedItem = "TXHOUSTON"
                    Files.Enqueue(merged)
                    add.cmdYes.PerformClick()

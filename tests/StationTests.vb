@@ -18,7 +18,7 @@ Public Class StationTests
         Dim rs As Dao.Recordset = db.OpenRecordset(table)
         Dim count As Integer = 0
         Do Until rs.EOF
-            If rs.Fields("LOOKUP").Value = lookup Then count += 1
+            If Trim(rs.Fields("LOOKUP").Value) = lookup Then count += 1
             rs.MoveNext()
         Loop
         db.Close()
@@ -51,6 +51,10 @@ Public Class StationTests
     <Fact>
     Public Sub DeletingAStationLeavesNoRowNorFileOfIt()
         Dim folder As String = Stations()
+        ' a lookup stored with trailing blanks is the one the list shows trimmed
+        Dim db As Dao.Database = New Dao.DBEngine().OpenDatabase(folder & "stations.mdb")
+        db.Execute("UPDATE WEATHER_LIST SET LOOKUP = 'TXAUSTIN  ' WHERE LOOKUP = 'TXAUSTIN'")
+        db.Close()
         UI.Run(Sub()
                    Click(WeatherImportTests.Menu(), "cmdDelSW")
                    Dim delete As frmDeleteWS = WeatherImport.My.MyProject.Forms.frmDeleteWS
@@ -58,13 +62,19 @@ Public Class StationTests
                    delete.cboSW.SelectedItem = "TXAUSTIN"
                    delete.cmdDelSW.PerformClick()
                    Assert.Equal({"TXHOUSTON"}, delete.cboSW.Items.Cast(Of String)())
+                   Assert.False(File.Exists(folder & "txaus.dly"))
+                   Assert.True(File.Exists(folder & "txhou.dly"))
+                   Assert.Equal(0, Rows(folder & "stations.mdb", "WEATHER_DATA", "TXAUSTIN"))
+                   Assert.Equal(0, Rows(folder & "stations.mdb", "WEATHER_LIST", "TXAUSTIN"))
+                   Assert.Equal(12, Rows(folder & "stations.mdb", "WEATHER_DATA", "TXHOUSTON"))
+                   Assert.Equal(1, Rows(folder & "stations.mdb", "WEATHER_LIST", "TXHOUSTON"))
+                   ' the last station too, which leaves the list empty
+                   delete.cboSW.SelectedItem = "TXHOUSTON"
+                   delete.cmdDelSW.PerformClick()
+                   Assert.Empty(delete.cboSW.Items)
                    delete.cmdBack.PerformClick()
                End Sub, folder.TrimEnd("/"c) & "\stations.mdb")
-        Assert.False(File.Exists(folder & "txaus.dly"))
-        Assert.True(File.Exists(folder & "txhou.dly"))
-        Assert.Equal(0, Rows(folder & "stations.mdb", "WEATHER_DATA", "TXAUSTIN"))
-        Assert.Equal(0, Rows(folder & "stations.mdb", "WEATHER_LIST", "TXAUSTIN"))
-        Assert.Equal(12, Rows(folder & "stations.mdb", "WEATHER_DATA", "TXHOUSTON"))
-        Assert.Equal(1, Rows(folder & "stations.mdb", "WEATHER_LIST", "TXHOUSTON"))
+        Assert.False(File.Exists(folder & "txhou.dly"))
+        Assert.Equal(0, Rows(folder & "stations.mdb", "WEATHER_LIST", "TXHOUSTON"))
     End Sub
 End Class

@@ -68,7 +68,19 @@ Public Class WeatherImportTests
                    units.cmdCont.PerformClick()
                End Sub, folder & "excel.txt")
         ' a blank Tmin or precip stays the missing marker 999 through the unit change
-        Assert.Equal({"  2020   1   1  10.5    25   999  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10   999    65   3.5   410"}, File.ReadAllLines(folder & "new.dly"))
+        Dim written() As String = {"  2020   1   1  10.5    25   999  12.7  0.00  0.00 0.000", "  2020   1   2    12    20    10   999    65   3.5   410"}
+        Assert.Equal(written, File.ReadAllLines(folder & "new.dly"))
+        ' a save cancelled the next time writes nothing over the file saved before
+        UI.Run(Sub()
+                   Click(Menu(), "cmdExcel")
+                   Dim units As frmExcelFile = WeatherImport.My.MyProject.Forms.frmExcelFile
+                   units.optTemp1.PerformClick()
+                   units.optRain1.PerformClick()
+                   units.optSave0.PerformClick()
+                   units.cmdCont.PerformClick()
+               End Sub, folder & "excel.txt")
+        Assert.Contains("did not complete", Messages.Last())
+        Assert.Equal(written, File.ReadAllLines(folder & "new.dly"))
     End Sub
 
     <Fact>
@@ -90,10 +102,10 @@ Public Class WeatherImportTests
 
     <Fact>
     Public Sub AnEditSavedIsRewrittenToTheDly()
-        Dim file As String = Dly(NewFolder(), "edit.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00   400", "  2020   1   2  12.0 20.00 10.00  0.00 65.00  3.50")
+        Dim file As String = Dly(NewFolder(), "edit.dly", "  2020   1   1  10.5 25.00 15.00 12.70  0.00  0.00   400", "  2020   1   2  12.0 20.00 10.00  0.00 65.00  3.50", "  2020   1   3  12.0 20.00 10.00       65.00  3.50")
         UI.Run(Sub()
                    Dim editor As frmEdit = Edit(file)
-                   Assert.Equal(4, editor.DataGridView1.Rows.Count)
+                   Assert.Equal(5, editor.DataGridView1.Rows.Count)
                    Assert.Equal(25.0, CDbl(editor.DataGridView1.Rows(2).Cells(5).Value))
                    Type(editor.DataGridView1, 3, 6, "23.45")
                    Type(editor.DataGridView1, 3, 10, "2.5")
@@ -102,8 +114,9 @@ Public Class WeatherImportTests
                    Assert.Equal(23.45, CDbl(editor.DataGridView1.Rows(3).Cells(5).Value))
                    editor.cmdBack2.PerformClick()
                End Sub)
-        ' a metric Tmax keeps its decimals, and the CO2 of the day not edited is written again
-        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00   400", "  2020   1   2    12 23.45    10   2.5    65   3.5 0.000"}, IO.File.ReadAllLines(file))
+        ' a metric Tmax keeps its decimals, the CO2 of the day not edited is written again, and a
+        ' blank precipitation is missing
+        Assert.Equal({"  2020   1   1  10.5    25    15  12.7  0.00  0.00   400", "  2020   1   2    12 23.45    10   2.5    65   3.5 0.000", "  2020   1   3    12    20    10   999    65   3.5 0.000"}, IO.File.ReadAllLines(file))
     End Sub
 
     <Fact>
@@ -201,7 +214,8 @@ Public Class WeatherImportTests
                    Type(grid, 2, 6, "60")
                    Type(grid, 2, 12, "150")
                    Type(grid, 2, 14, "5")
-                   Assert.Equal({"", "400", "", "", "5"}, {4, 10, 6, 12, 14}.Select(Function(c) CStr(DelArray(c, 2))))
+                   Type(grid, 2, 8, "abc")
+                   Assert.Equal({"", "400", "", "", "5", ""}, {4, 10, 6, 12, 14, 8}.Select(Function(c) CStr(DelArray(c, 2))))
                    Assert.Equal(4, Messages.Count)
                    Assert.Contains("Can not be less then 0", Messages(0))
                    Assert.Contains("out of the upper range. do you want to keep it", Messages(1))
@@ -216,6 +230,14 @@ Public Class WeatherImportTests
     <Fact>
     Public Sub LeapYearsAndMonthLengths()
         Assert.Equal({False, True, True, False}, {1900, 2000, 2024, 2023}.Select(Function(y) CBool(Leapyear(y))))
+        ' the same where the decimal separator is a comma
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.False(CBool(Leapyear(2023)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         For Each c In {({2024, 2, 29, 1}), ({2023, 2, 29, 0}), ({2023, 4, 31, 0}), ({2023, 4, 30, 1}), ({2023, 13, 1, 0}), ({2023, 1, 0, 0})}
             Leapyear(c(0))
             GoodDate = True

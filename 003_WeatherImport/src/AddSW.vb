@@ -235,6 +235,7 @@ ErrorHandler:
         fraWait1.Close()
         Exit Sub
 ErrorHandler:
+        If strmRead IsNot Nothing Then strmRead.Close()
         MsgBox((Err.Description))
         Err.Clear()
         fraWait1.Close()
@@ -809,6 +810,7 @@ ErrorHandler:
     End Sub
 
     Private Sub cboLoc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLoc.SelectedIndexChanged
+        On Error GoTo ErrorHandler
 
         Dim i As Integer, xnum As Integer
         ' ReDim drops the values of the previous selection.
@@ -886,7 +888,11 @@ ErrorHandler:
         Write_Weather2Set()
         Write_WindSet()
 
-
+        Exit Sub
+ErrorHandler:
+        If strmRead1 IsNot Nothing Then strmRead1.Close()
+        MsgBox(Err.Description)
+        Err.Clear()
     End Sub
     Sub Write_WindSet()
         On Error GoTo ErrorHandler
@@ -925,7 +931,7 @@ ErrorHandler:
                 .Seek("=", WindSX, i)
                 ' A month fills its column only when the row found has that month. Otherwise the
                 ' column stays empty.
-                If .Fields("Month").Value = i Then
+                If Not .NoMatch AndAlso .Fields("Month").Value = i Then
                     WindA(i, 1) = f6_2(.Fields("UAVM").Value)
                     WindA(i, 2) = f6_2(.Fields("D1").Value)
                     WindA(i, 3) = f6_2(.Fields("D2").Value)
@@ -972,6 +978,7 @@ ErrorHandler:
         End With
         Exit Sub
 ErrorHandler:
+        If outFile IsNot Nothing Then outFile.Close()
         Err.Clear()
 
     End Sub
@@ -1014,6 +1021,7 @@ ErrorHandler:
             .Seek("=", SWnamed, "TMX")
             ' With no TMX row for the station, nothing after the two header lines is written.
             If .NoMatch Then
+                outFile.Close()
             Else
                 buffer = f6_2(CDbl(.Fields("January").Value))
                 buffer = buffer + f6_2(CDbl(.Fields("February").Value))
@@ -1268,6 +1276,7 @@ ErrorHandler:
 
         Exit Sub
 ErrorHandler:
+        If outFile IsNot Nothing Then outFile.Close()
         Err.Clear()
 
     End Sub
@@ -1296,8 +1305,8 @@ ErrorHandler:
         ' EPIC.SIT.
         outFile = File.CreateText(WPath & "Ep3456.wh1")
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
 
             While .EOF = False
                 ' get the file ready to save outy
@@ -1371,6 +1380,7 @@ ErrorHandler:
         outFile.Close()
         Exit Sub
 ErrorHandler:
+        If outFile IsNot Nothing Then outFile.Close()
         Err.Clear()
 
         MsgBox("The import climate operation has been Error out It did not complete the operation", vbInformation, "Message from:  WriteDirtyFile")

@@ -116,9 +116,9 @@ ErrBlk:
         Dim j As Integer
         Dim k As Integer
         j = 1
-        k = Len(Trim(i4))
+        k = Len(Str(i4))
         For i = j To k
-            CharX = Mid(Trim(i4), i, 1)
+            CharX = Mid(Str(i4), i, 1)
             Select Case Asc(CharX)
                 Case 46
                     LeapY = False
@@ -249,22 +249,22 @@ ErrBlk:
                                     .Fields("year").Value = CInt(Mid(buffer, 1, 6))
                                     .Fields("Month").Value = CInt(Mid(buffer, 7, 4))
                                     .Fields("Day").Value = CInt(Mid(buffer, 11, 4))
-                                    If IsNumeric(Val(Mid(buffer, 15, 6))) = False Then
+                                    If IsNumeric(Mid(buffer, 15, 6)) = False Then
                                         .Fields("SRAD").Value = 0
                                     Else
                                         .Fields("SRAD").Value = (Val(Trim(Mid(buffer, 15, 6))))
                                     End If
-                                    If IsNumeric(Val(Mid(buffer, 21, 6))) = False Then
+                                    If IsNumeric(Mid(buffer, 21, 6)) = False Then
                                         .Fields("tMax").Value = 999
                                     Else
                                         .Fields("tMax").Value = (Val(Trim(Mid(buffer, 21, 6))))
                                     End If
-                                    If IsNumeric(Val(Mid(buffer, 27, 6))) = False Then
+                                    If IsNumeric(Mid(buffer, 27, 6)) = False Then
                                         .Fields("tMin").Value = 999
                                     Else
                                         .Fields("tMin").Value = (Val(Trim(Mid(buffer, 27, 6))))
                                     End If
-                                    If IsNumeric(Val(Mid(buffer, 33, 6))) = False Then
+                                    If IsNumeric(Mid(buffer, 33, 6)) = False Then
                                         .Fields("precip").Value = 999
                                     Else
                                         .Fields("precip").Value = (Val(Trim(Mid(buffer, 33, 6))))
@@ -308,6 +308,7 @@ ErrBlk:
         End With
 Exit Sub
 ErrBlk:
+        If sr IsNot Nothing Then sr.Close()
         Err.Clear()
         MsgBox("The import climate operation has been Error out It did not complete the operation", MsgBoxStyle.Information, "Message from:  fillfirstfile")
     End Sub
@@ -435,8 +436,8 @@ ErrBlk:
 
         Dim sw As StreamWriter = File.CreateText(Exportfilename)
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 myyear = .Fields("Year").Value
                 Myi = (.Fields("Day").Value)
@@ -499,6 +500,7 @@ ErrBlk:
 
 Exit Sub
 ErrBlk:
+        If sw IsNot Nothing Then sw.Close()
         Err.Clear()
         MsgBox("The import climate operation has been Error out It did not complete the operation", MsgBoxStyle.Information, "Message from:  WriteFlatefile")
     End Sub
@@ -513,8 +515,8 @@ ErrBlk:
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
 
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 .Edit()
                 If .Fields("Tmax").Value <> 999 Then .Fields("Tmax").Value = FarenToCent(.Fields("Tmax").Value)
@@ -532,8 +534,8 @@ ErrBlk:
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
 
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 .Edit()
                 ' Inches to mm, rounded to 2 decimals. Example: 0.5 in gives 12.7 mm. A 999
@@ -602,8 +604,8 @@ ErrBlk:
             buffer = myi4(Numyear) & myi4(STY)
 
             sw.Write(buffer & vbCrLf)
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             Do Until .EOF
                 myyear = .Fields("Year").Value
                 Myi = (.Fields("Day").Value)
@@ -660,6 +662,7 @@ ErrBlk:
         '************************************************************
 Exit Sub
 ErrBlk:
+        If sw IsNot Nothing Then sw.Close()
         Err.Clear()
         MsgBox("The import climate operation has been Error out It did not complete the operation", MsgBoxStyle.Information, "Message from:  fillfirstfile")
     End Sub
@@ -1269,6 +1272,7 @@ ErrBlk:
         End With
 Exit Sub
 ErrBlk:
+        If sr IsNot Nothing Then sr.Close()
         frmSave.Close()
         MsgBox(" Error in read Wxgn output File", MsgBoxStyle.Critical)
         Err.Clear()

@@ -85,6 +85,7 @@ Public Class fDownLoad
                     TitleString = .Fields("Tidle").Value
                 End If
             End If
+            .Close()
         End With
         If DlyString = "" Then
             frmConvert.Visible = False
@@ -118,6 +119,7 @@ Err_Handler:
             Else
                 CmdMHelp.Visible = False
             End If
+            .Close()
         End With
         ' Closed so the instructions of the previous site are not left open.
         frmAdobe.Close()
@@ -138,6 +140,7 @@ Err_Handler:
             Else
                 CmdMHelp.Visible = False
             End If
+            .Close()
         End With
         frmAdobe.Close()
     End Sub
@@ -157,6 +160,7 @@ Err_Handler:
             Else
                 CmdMHelp.Visible = False
             End If
+            .Close()
         End With
         frmAdobe.Close()
     End Sub

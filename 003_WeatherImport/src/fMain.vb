@@ -379,6 +379,7 @@ Public Class fMain
         Exit Sub
 ' When this runs, frmExcelFile is not shown and the menu stays visible.
 MyErrorHandler:
+        If myFile IsNot Nothing Then myFile.Close()
         MsgBox(Err.Description)
         Call Err.Clear()
 
@@ -490,6 +491,8 @@ MyErrorHandler:
 
         Exit Sub
 MyErrorHandler:
+        If myFile IsNot Nothing Then myFile.Close()
+        If myFile1 IsNot Nothing Then myFile1.Close()
         MsgBox(Err.Description)
         Call Err.Clear()
         Exit Sub

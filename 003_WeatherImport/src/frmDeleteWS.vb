@@ -20,11 +20,12 @@ Public Class frmDeleteWS
         cmdDelSW.Visible = False
         With WSTable
             .Index = "Lookup"
-            .MoveFirst()
+            If .RecordCount > 0 Then .MoveFirst()
             Do Until .EOF
                 cboSW.Items.Add(Trim(.Fields("Lookup").Value))
                 .MoveNext()
             Loop
+            .Close()
         End With
     End Sub
 
@@ -41,11 +42,12 @@ See_Ya:
                 ' The whole table is scanned, so if several rows match, the last one's STATION
                 ' wins.
                 Do Until .EOF
-                    If .Fields("Lookup").Value = swnamed Then
+                    If Trim(.Fields("Lookup").Value) = swnamed Then
                         DlyName = .Fields("STATION").Value
                     End If
                     .MoveNext()
                 Loop
+                .Close()
             End With
             cmdDelSW.Visible = True
         End If
@@ -65,7 +67,7 @@ See_Ya:
         With WSDataTbl
             .MoveFirst()
             Do Until .EOF
-                If .Fields("LOOKUP").Value = swnamed Then
+                If Trim(.Fields("LOOKUP").Value) = swnamed Then
                     ' A deleted DAO row stays current until MoveNext, so the scan carries on.
                     .Delete()
                 End If
@@ -79,7 +81,7 @@ See_Ya:
             .Index = "Lookup"
             .MoveFirst()
             Do Until .EOF
-                If .Fields("Lookup").Value = swnamed Then
+                If Trim(.Fields("Lookup").Value) = swnamed Then
                     .Delete()
                 End If
                 .MoveNext()
@@ -88,11 +90,12 @@ See_Ya:
             ' Reloaded from the table so the removed station drops out of the list.
             cboSW.Items.Clear()
             .Index = "Lookup"
-            .MoveFirst()
+            If .RecordCount > 0 Then .MoveFirst()
             Do Until .EOF
                 cboSW.Items.Add(Trim(.Fields("Lookup").Value))
                 .MoveNext()
             Loop
+            .Close()
         End With
 
         ' Clearing forces a new pick before another delete.

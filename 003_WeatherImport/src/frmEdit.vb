@@ -235,7 +235,7 @@ Public Class frmEdit
                         Else
                             .Rows(j).Cells(7).Value = Math.Round(CentToFaren(DlyTbl.Fields("tMin").Value), 2)
                             DelArray(7, j) = Math.Round(CentToFaren(DlyTbl.Fields("tMin").Value), 2)
-                            If DlyTbl.Fields("tMin").Value > 35 Then
+                            If DlyTbl.Fields("tMin").Value > 50 Then
 
                                 .Rows(j).Cells(7).Style.BackColor = Color.Yellow
                             ElseIf DlyTbl.Fields("tMax").Value < DlyTbl.Fields("tMin").Value Then
@@ -892,9 +892,10 @@ ErrHand:
         If Row < 2 Then Exit Sub
         Col = e.ColumnIndex
         If Col < 4 Then Exit Sub
-        ' Clearing a New cell also clears its pending edit, so the save skips that field. The text
-        ' typed is read, as Mono raises this event before it stores the value in the cell.
-        If DataGridView1.Rows(Row).Cells(Col).EditedFormattedValue = "" Then
+        ' Clearing a New cell, or typing text that is not a number, also clears its pending edit,
+        ' so the save skips that field. The text typed is read, as Mono raises this event before
+        ' it stores the value in the cell.
+        If Not IsNumeric(DataGridView1.Rows(Row).Cells(Col).EditedFormattedValue) Then
             DelArray(Col, Row) = ""
         Else
             CheckV = DataGridView1.Rows(Row).Cells(Col).EditedFormattedValue

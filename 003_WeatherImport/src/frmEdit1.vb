@@ -36,7 +36,7 @@ Public Class frmEdit1
         Exit Sub
 oops:
         ' For 32755, the BackOut increment is undone and this form returns. Other errors are
-        ' cleared without a message.
+        ' shown, and this form returns.
         If Err.Number = 32755 Then
             Err.Clear()
             BackOut = BackOut - 1
@@ -44,6 +44,9 @@ oops:
             fraWait1.Close()
             Exit Sub
         End If
+        MsgBox(Err.Description)
+        Me.Show()
+        fraWait1.Close()
         Err.Clear()
     End Sub
 
@@ -160,6 +163,8 @@ oops:
         Exit Sub
 oops:
         MsgBox(Err.Description)
+        Me.Show()
+        fraWait1.Close()
         Err.Clear()
     End Sub
 

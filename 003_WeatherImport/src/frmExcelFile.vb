@@ -51,8 +51,7 @@ Public Class frmExcelFile
             mySaveFileDialog.FilterIndex = 2
             mySaveFileDialog.RestoreDirectory = True
 
-            ' If the dialog is cancelled, Exportfilename keeps whatever it held before and
-            ' Writeflatfile still runs.
+            ' If the dialog is cancelled, nothing is written and control goes to Err_Handler.
             If (mySaveFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 ' OpenFile creates or truncates the chosen file. It is closed at once so
                 ' Writeflatfile can reopen it by name.
@@ -61,7 +60,8 @@ Public Class frmExcelFile
                     Exportfilename = mySaveFileDialog.FileName
                     myStream.Close()
                 End If
-
+            Else
+                GoTo Err_Handler
             End If
 
             Writeflatfile()
@@ -103,23 +103,23 @@ Public Class frmExcelFile
                     taccess.Fields("Month").Value = CInt(Mid(buffer, 7, 4))
                     taccess.Fields("Day").Value = CInt(Mid(buffer, 11, 4))
                     'check for non numeric data
-                    If Not IsNumeric(Val(Mid(buffer, 15, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 15, 6)) Then
                         taccess.Fields("SRAD").Value = 0
                     Else
                         taccess.Fields("SRAD").Value = Val(Trim(Mid(buffer, 15, 6)))
                     End If
 
-                    If Not IsNumeric(Val(Mid(buffer, 21, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 21, 6)) Then
                         taccess.Fields("tMax").Value = 999
                     Else
                         taccess.Fields("tMax").Value = Val(Trim(Mid(buffer, 21, 6)))
                     End If
-                    If Not IsNumeric(Val(Mid(buffer, 27, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 27, 6)) Then
                         taccess.Fields("tMin").Value = 999
                     Else
                         taccess.Fields("tMin").Value = Val(Trim(Mid(buffer, 27, 6)))
                     End If
-                    If Not IsNumeric(Val(Mid(buffer, 33, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 33, 6)) Then
                         taccess.Fields("precip").Value = 999
                     Else
                         taccess.Fields("precip").Value = Val(Trim(Mid(buffer, 33, 6)))
@@ -145,23 +145,23 @@ Public Class frmExcelFile
                     taccess.Fields("Month").Value = CInt(Mid(buffer, 7, 4))
                     taccess.Fields("Day").Value = CInt(Mid(buffer, 11, 4))
                     'check for non numeric data
-                    If Not IsNumeric(Val(Mid(buffer, 15, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 15, 6)) Then
                         taccess.Fields("SRAD").Value = 0
                     Else
                         taccess.Fields("SRAD").Value = Val(Trim(Mid(buffer, 15, 6)))
                     End If
 
-                    If Not IsNumeric(Val(Mid(buffer, 21, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 21, 6)) Then
                         taccess.Fields("tMax").Value = 999
                     Else
                         taccess.Fields("tMax").Value = Val(Trim(Mid(buffer, 21, 6)))
                     End If
-                    If Not IsNumeric(Val(Mid(buffer, 27, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 27, 6)) Then
                         taccess.Fields("tMin").Value = 999
                     Else
                         taccess.Fields("tMin").Value = Val(Trim(Mid(buffer, 27, 6)))
                     End If
-                    If Not IsNumeric(Val(Mid(buffer, 33, 6))) Then
+                    If Not IsNumeric(Mid(buffer, 33, 6)) Then
                         taccess.Fields("precip").Value = 999
                     Else
                         taccess.Fields("precip").Value = Val(Trim(Mid(buffer, 33, 6)))

@@ -70,11 +70,11 @@ Public Class frmUpdateWS
             Next
             For j = 1 To 12
                 .Index = "By_month"
-                ' The Month check below guards against a failed Seek. A month with no row for
+                ' The NoMatch check below guards against a failed Seek. A month with no row for
                 ' WindSX leaves its cells empty, and that month's column is then absent from every
                 ' output line.
                 .Seek("=", WindSX, j)
-                If .Fields("Month").Value = j Then
+                If Not .NoMatch AndAlso .Fields("Month").Value = j Then
                     Monthly(j, 1) = f6_2(.Fields("UAVM").Value)
                     Monthly(j, 2) = f6_2(.Fields("D1").Value)
                     Monthly(j, 3) = f6_2(.Fields("D2").Value)
@@ -118,6 +118,7 @@ Public Class frmUpdateWS
         End With
         Exit Sub
 eWrite_WindSet:
+        If filenum IsNot Nothing Then filenum.Close()
         Err.Clear()
 
     End Sub
@@ -156,7 +157,7 @@ eWrite_WindSet:
             .Seek("=", SWnamed, "TMX")
             ' If any element row is missing for the station, writing stops there, and the file
             ' holds only the rows before it.
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -175,7 +176,7 @@ eWrite_WindSet:
             '----------------------------TMN---------------------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "TMN")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -192,7 +193,7 @@ eWrite_WindSet:
             '-----------------------------------SDMX-----------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "SDMX")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -209,7 +210,7 @@ eWrite_WindSet:
             '--------------------------------------SDMN ----------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "SDMN")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -226,7 +227,7 @@ eWrite_WindSet:
             '------------------------------------PRCP----------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "PRCP")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -243,7 +244,7 @@ eWrite_WindSet:
             '----------------------------------SDRF----------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "SDRF")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -260,7 +261,7 @@ eWrite_WindSet:
             '-----------------------------------SKRF--------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "SKRF")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -277,7 +278,7 @@ eWrite_WindSet:
             '------------------------------------------PW|D-----------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "PW|D")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -294,7 +295,7 @@ eWrite_WindSet:
             '--------------------------------PW|W---------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "PW|W")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -311,7 +312,7 @@ eWrite_WindSet:
             '--------------------------------------------DAYP-----------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "DAYP")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -331,7 +332,7 @@ eWrite_WindSet:
             ' ZERO_LINE record and always sits between DAYP and RAD.
             .Seek("=", "MISSING_LINE", "ZERO_LINE")
 
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -349,7 +350,7 @@ eWrite_WindSet:
             '----------------------------------------------rad----------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "RAD")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -367,7 +368,7 @@ eWrite_WindSet:
             '------------------------------------------RHUM------------------------------
             .Index = "Field_order"
             .Seek("=", SWnamed, "RHUM")
-            If .NoMatch = True Then Exit Sub
+            If .NoMatch = True Then GoTo eWrite_Weather2Setl
             buffer = f6_2(.Fields("January").Value)
             buffer = buffer & f6_2(.Fields("February").Value)
             buffer = buffer & f6_2(.Fields("March").Value)
@@ -388,6 +389,7 @@ eWrite_WindSet:
         End With
         Exit Sub
 eWrite_Weather2Setl:
+        If filenum IsNot Nothing Then filenum.Close()
         Err.Clear()
     End Sub
 
@@ -509,6 +511,7 @@ eWrite_Weather2Setl:
         cmdGetDly.Visible = False
         Exit Sub
 cmdGetDly_ClickErr:
+        If inputfile IsNot Nothing Then inputfile.Close()
         fraWait1.Close()
 
         Me.Show()
@@ -634,8 +637,8 @@ eWrightsite:
         filenum = System.IO.File.CreateText(WPath & "Ep3456.wh1")
         Dim save1 As Integer
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
 
             Do While .EOF = False
                 yearx = .Fields("Year").Value
@@ -662,6 +665,7 @@ next1:
                 End If
                 MRHUM = f6_2(Val(.Fields("RHUM").Value))
                 WindX = f6_2(Val(.Fields("wind").Value))
+                CO2 = ""
                 If Val(.Fields("CO2").Value) <> 0 Then
                     Dim CO2L As String
                     Dim X As Long
@@ -708,6 +712,7 @@ eOutpdirty:
     End Sub
 
     Private Sub cboSW_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSW.SelectedIndexChanged
+        On Error GoTo ecboSW_SelectedIndexChanged
         ' This array is resized on every selection. WrightSite uses only slots 1 to 5.
         ReDim WSArray2(24)
         SWnamed = cboSW.Text
@@ -720,7 +725,7 @@ eOutpdirty:
             ' the last one wins. If none matches, NewWSX and WindSX keep whatever values they held
             ' before.
             Do While .EOF = False
-                If .Fields("Lookup").Value = SWnamed Then
+                If Trim(.Fields("Lookup").Value) = SWnamed Then
                     NewWSX = .Fields("Station").Value
                     WindSX = .Fields("WIND_STATION").Value
                     WSArray2(1) = .Fields("LATITUDE").Value
@@ -787,6 +792,10 @@ eOutpdirty:
 
         ' Merging is offered only after the station's own daily data has loaded.
         cmdGetDly.Visible = True
-
+        Exit Sub
+ecboSW_SelectedIndexChanged:
+        If inputfile IsNot Nothing Then inputfile.Close()
+        MsgBox(Err.Description)
+        Err.Clear()
     End Sub
 End Class

@@ -588,7 +588,7 @@ ERR_OUT:
             .MoveFirst()
             While Not .EOF
                 ' There is no exit on a match, so the last matching row fills the fields.
-                If !Lookup = SW Then
+                If Trim(!Lookup) = SW Then
                     cboCounty.Text = !County
                     txtLat.Text = !Latitude
                     txtLong.Text = !Longitude
@@ -598,6 +598,7 @@ ERR_OUT:
                 End If
                 .MoveNext()
             End While
+            .Close()
         End With
     End Sub
 
@@ -994,8 +995,8 @@ ERR_OUT:
         Dim fileErr As TextWriter
         fileErr = File.CreateText(WPath & "Ep3456.wh1")
         With DlyTbl
-            .MoveFirst()
             .Index = "date"
+            .MoveFirst()
             While Not .EOF
                 YEAR = !YEAR
                 Day2 = !day
@@ -1021,6 +1022,7 @@ ERR_OUT:
                 End If
                 RHUM = f6_2(Val(!RHUM))
                 WIND = f6_2(Val(!wind))
+                CO2X = ""
                 ' CO2 is rounded to 2, then 1, then 0 decimals until its text fits in six
                 ' characters. Example: 412.3456 becomes 412.35.
                 If Val(!CO2) <> 0 Then
