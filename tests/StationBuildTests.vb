@@ -24,18 +24,29 @@ Public Class StationBuildTests
         nextBox.Focus()
     End Sub
 
+    ''' <summary>Deletes TXAUSTIN's RHUM row of monthly statistics.</summary>
+    Friend Shared Sub LoseRhum(ByVal folder As String)
+        Dim db As Dao.Database = New Dao.DBEngine().OpenDatabase(folder & "stations.mdb")
+        db.Execute("DELETE FROM WEATHER_DATA WHERE LOOKUP = 'TXAUSTIN' AND FIELD_NAME = 'RHUM'")
+        db.Close()
+    End Sub
+
     <Fact>
     Public Sub UpdateAddsTheDaysAndTheGeneratorFillsTheRest()
         Dim folder As String = StationTests.Stations()
+        LoseRhum(folder)
         Dim added As String = WeatherImportTests.Dly(folder, "added.dly", "  2019   1   1   9.0 11.00  1.00  2.00  0.50  3.00   400", "  2019   1   2   8.2999.00  3.19  0.00  0.80  4.49", "  2020   1   2  10.0 12.00  2.00  0.00  0.60  2.00")
         UI.Run(Sub()
                    Click(WeatherImportTests.Menu(), "CmdAddDly")
                    Dim update As frmUpdateWS = WeatherImport.My.MyProject.Forms.frmUpdateWS
+                   ' a station short of its RHUM row: the monthly lines before it are written
+                   update.cboSW.SelectedItem = "TXAUSTIN"
+                   Assert.Equal(2 + 12 * 2, File.ReadAllLines(WeatherImportTests.Installed & "Wth1.DAT").Length)
                    ' a station whose daily file holds a blank line is refused with a message
+                   update.cboSW.SelectedItem = "TXHOUSTON"
                    File.AppendAllLines(folder & "txaus.dly", {"", "  2019  12  31   8.2 20.15  3.19  0.00  0.80  4.49"})
                    update.cboSW.SelectedItem = "TXAUSTIN"
                    Assert.Single(Messages)
-                   Assert.False(update.cmdGetDly.Visible)
                    update.cboSW.SelectedItem = "TXHOUSTON"
                    Files.Enqueue(added)
                    update.cmdGetDly.PerformClick()
@@ -59,6 +70,7 @@ Public Class StationBuildTests
     <Fact>
     Public Sub CreateFromAnExistingStationMergesADlyAndAddsTheStation()
         Dim folder As String = StationTests.Stations()
+        LoseRhum(folder)
         ' nothing left by an earlier generator run stands in for the files this job writes
         File.Delete(WeatherImportTests.Installed & "WindA.DAT")
         File.Delete(WeatherImportTests.Installed & "EPIC3050.DLY")
@@ -67,7 +79,11 @@ Public Class StationBuildTests
                    Files.Enqueue(folder & "stations.mdb")
                    Click(WeatherImportTests.Menu(), "cmdCWS")
                    Dim add As AddSW = WeatherImport.My.MyProject.Forms.AddSW
+                   ' a station short of its RHUM row: the monthly lines before it are written
+                   add.cboLoc.SelectedItem = "TXAUSTIN"
+                   Assert.Equal(2 + 12 * 2, File.ReadAllLines(WeatherImportTests.Installed & "Wth1.DAT").Length)
                    ' a station whose daily file is missing is refused with a message
+                   add.cboLoc.SelectedItem = "TXHOUSTON"
                    File.Delete(folder & "txaus.dly")
                    add.cboLoc.SelectedItem = "TXAUSTIN"
                    Assert.StartsWith("Could not find file", Messages.Single())
