@@ -443,8 +443,7 @@ mainA_CkMyDate_Err:
         Dim uvo As Boolean = False
         Dim ux As Double
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
-        Dim mytbl5 = DlyTbl
-        With mytbl5
+        With DlyTbl
             .MoveFirst()
 
             ' This pass runs in table order and stops at the first solar value above 100. One such
@@ -554,26 +553,25 @@ mainA_ValdataCC_Err:
         ' Writes one text line per row of dly_temp in date order. The first pass replaces nulls
         ' with defaults so the second pass never formats a null.
         On Error GoTo writeflatfiletbErr
-        Dim o As String = ""
-        Dim e As String = ""
-        Dim chl As String = ""
-        Dim p As String = ""
-        Dim hp As String = ""
-        Dim cov As String = ""
-        Dim b As String = ""
-        Dim i As Integer
-        Dim j As Integer
-        Dim k As Integer
-        Dim bk As Double
-        Dim cn As String = ""
-        Dim ukn As String = ""
-        Dim hn As String = ""
-        Dim ban9 As String
-        Dim mysg1 As StreamWriter
-        mysg1 = File.CreateText(Exportfilename)
+        Dim maxField As String = ""
+        Dim minField As String = ""
+        Dim co2Field As String = ""
+        Dim precipField As String = ""
+        Dim humidityField As String = ""
+        Dim co2Text As String = ""
+        Dim yearField As String = ""
+        Dim rowYear As Integer
+        Dim rowDay As Integer
+        Dim rowMonth As Integer
+        Dim co2Value As Double
+        Dim dayField As String = ""
+        Dim windField As String = ""
+        Dim solarField As String = ""
+        Dim monthField As String
+        Dim dlyWriter As StreamWriter
+        dlyWriter = File.CreateText(Exportfilename)
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
-        Dim mytbl = DlyTbl
-        With mytbl
+        With DlyTbl
             .Index = "date"
             .MoveFirst()
             Do While .EOF <> True
@@ -617,10 +615,8 @@ mainA_ValdataCC_Err:
             Loop
             .Close()
         End With
-        mytbl = Nothing
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
-        mytbl = DlyTbl
-        With mytbl
+        With DlyTbl
             .Index = "date"
             .MoveFirst()
             Do While .EOF <> True
@@ -633,74 +629,73 @@ mainA_ValdataCC_Err:
                     End If
                     Me.ProgressBar1.Value = Qt
                 End If
-                i = .Fields("Year").Value
-                ' j holds the day and k the month. The line is written year, month, day.
-                j = .Fields("Day").Value
-                k = .Fields("Month").Value
+                rowYear = .Fields("Year").Value
+                rowDay = .Fields("Day").Value
+                rowMonth = .Fields("Month").Value
 
-                b = f6x_0(i)
-                ban9 = f4x_0(k)
-                cn = f4x_0(j)
+                yearField = f6x_0(rowYear)
+                monthField = f4x_0(rowMonth)
+                dayField = f4x_0(rowDay)
 
-                hn = f6_1(Val(.Fields("Solar_Radiation").Value))
-                o = f6_2(Val(.Fields("Max_Temperature").Value))
-                e = f6_2(Val(.Fields("Min_Temperature").Value))
-                p = f6_2(Val(.Fields("Total_Precipitation").Value))
+                solarField = f6_1(Val(.Fields("Solar_Radiation").Value))
+                maxField = f6_2(Val(.Fields("Max_Temperature").Value))
+                minField = f6_2(Val(.Fields("Min_Temperature").Value))
+                precipField = f6_2(Val(.Fields("Total_Precipitation").Value))
                 ' Forces precipitation to exactly 6 characters. For example, "12.7" becomes "
                 ' 12.7", and anything longer is cut to its first 6 characters.
-                If Len(p) > 6 Then
-                    p = Mid(p, 1, 6)
+                If Len(precipField) > 6 Then
+                    precipField = Mid(precipField, 1, 6)
                 Else
-                    If Len(p) < 6 Then
+                    If Len(precipField) < 6 Then
                         For w As Integer = 1 To 6
-                            p = " " & p
-                            If Len(p) = 6 Then Exit For
+                            precipField = " " & precipField
+                            If Len(precipField) = 6 Then Exit For
                         Next
                     End If
                 End If
-                hp = f6_2(Val(.Fields("Relative_Humidity").Value))
-                ukn = f6_2(Val(.Fields("Wind_Speed").Value))
-                ' Only a zero CO2 value builds chl. For any other value, chl keeps what the last
-                ' zero row set, or "" if no zero row came first.
+                humidityField = f6_2(Val(.Fields("Relative_Humidity").Value))
+                windField = f6_2(Val(.Fields("Wind_Speed").Value))
+                ' Only a zero CO2 value builds co2Field. For any other value, co2Field keeps what the
+                ' last zero row set, or "" if no zero row came first.
                 If Val(.Fields("CO2").Value) = 0 Then
-                    cov = Val(.Fields("CO2").Value)      ' give me back the same in string form
-                    X = Len(cov)                         ' get the length of what I wont to cut out of it.
-                    bk = Val(.Fields("CO2").Value)
+                    co2Text = Val(.Fields("CO2").Value)      ' give me back the same in string form
+                    X = Len(co2Text)                         ' get the length of what I wont to cut out of it.
+                    co2Value = Val(.Fields("CO2").Value)
                     If X > 6 Then                      ' I may not need this
-                        bk = Math.Round(bk, 2)
-                        cov = bk
-                        X = Len(cov)
+                        co2Value = Math.Round(co2Value, 2)
+                        co2Text = co2Value
+                        X = Len(co2Text)
                     End If
                     If X > 6 Then                       ' I may not need this
-                        bk = Math.Round(bk, 1)
-                        cov = bk
-                        X = Len(cov)
+                        co2Value = Math.Round(co2Value, 1)
+                        co2Text = co2Value
+                        X = Len(co2Text)
                     End If
                     If X > 6 Then                       ' .... or this
-                        bk = Math.Round(bk, 0)
-                        cov = bk
-                        X = Len(cov)
+                        co2Value = Math.Round(co2Value, 0)
+                        co2Text = co2Value
+                        X = Len(co2Text)
                     End If
 
-                    chl = f6_3(bk)
+                    co2Field = f6_3(co2Value)
                 End If
                 Buffer = ""
                 ' Column order: year, month, day, solar radiation, max temperature, min
                 ' temperature, precipitation, humidity, wind speed, CO2.
-                Buffer = b & ban9 & cn & hn & o & e & p & hp & ukn & chl
+                Buffer = yearField & monthField & dayField & solarField & maxField & minField & precipField & humidityField & windField & co2Field
 
-                mysg1.Write(Buffer & vbNewLine)
+                dlyWriter.Write(Buffer & vbNewLine)
                 .MoveNext()
             Loop
             .Close()
         End With
-        mysg1.Close()
+        dlyWriter.Close()
         ProgressBar1.Value = 0
         ProgressBar1.Visible = False
         Exit Sub
 writeflatfiletbErr:
         FoundMdb = False
-        If mysg1 IsNot Nothing Then mysg1.Close()
+        If dlyWriter IsNot Nothing Then dlyWriter.Close()
         MsgBox(Err.Description & " mainA_writflatfiletb")
         Err.Clear()
     End Sub
@@ -710,11 +705,9 @@ writeflatfiletbErr:
     ''' For example, 32 gives 0.
     ''' </summary>
     Function FarenToCent(ByRef temp)
-        Dim x As Object
         On Error GoTo farentocenterror
         temp = (((CDbl(temp) - 32) * 5) / 9)
-        x = temp
-        Return (x)
+        Return temp
 farentocenterror:
         Err.Clear()
     End Function
