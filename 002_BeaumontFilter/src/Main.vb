@@ -45,7 +45,7 @@ Public Class Main
     Private Sub cmdStart_Click(sender As System.Object, e As System.EventArgs) Handles cmdStart.Click
         ' Create an instance of StreamReader to read from a file.
         Dim OpenFileDialog1 As New OpenFileDialog
-        Dim DateString, TLoString, TMaxString As String
+        Dim DateString, TMaxString, TMinString As String
         Dim IQ As Integer
         OpenFileDialog1.InitialDirectory = CMPath & "import\climate"
         OpenFileDialog1.Title = "Find Weather .txt File"
@@ -63,8 +63,8 @@ Public Class Main
         Buffer = sr.ReadLine()
         sr.Close()
         DateString = ""
-        TLoString = ""
         TMaxString = ""
+        TMinString = ""
         Y = 0
         ' Only the first line is split, on tabs. The first three columns must match the expected
         ' header text exactly after trimming, and any further columns are ignored. An empty file
@@ -78,9 +78,9 @@ Public Class Main
                     Case 0
                         DateString = DateString + CharB
                     Case 1
-                        TLoString = TLoString + CharB
-                    Case 2
                         TMaxString = TMaxString + CharB
+                    Case 2
+                        TMinString = TMinString + CharB
                 End Select
             End If
         Next
@@ -88,11 +88,11 @@ Public Class Main
             MsgBox(" The File you seleced is not a valued Beaumont txt File", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        If Trim(TLoString) <> "Air Temp Max(ºC)" Then
+        If Trim(TMaxString) <> "Air Temp Max(ºC)" Then
             MsgBox(" The File you seleced is not a valued Beaumont txt File", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        If Trim(TMaxString) <> "Air Temp Min(ºC)" Then
+        If Trim(TMinString) <> "Air Temp Min(ºC)" Then
             MsgBox(" The File you seleced is not a valued Beaumont txt File", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -100,19 +100,19 @@ Public Class Main
     End Sub
     Sub Climatolfilter1()
         Dim myStream As Stream
-        Dim saveFileDialog11 As New SaveFileDialog
+        Dim saveFileDialog1 As New SaveFileDialog
         On Error GoTo getfile
-        saveFileDialog11.InitialDirectory = CMPath & "import\climate"
-        saveFileDialog11.Title = "Set name and location to Save File"
-        saveFileDialog11.Filter = "Weather Files (*.dly)|*.dly"
-        saveFileDialog11.FilterIndex = 2
-        saveFileDialog11.RestoreDirectory = True
-        If saveFileDialog11.ShowDialog() = DialogResult.OK Then
+        saveFileDialog1.InitialDirectory = CMPath & "import\climate"
+        saveFileDialog1.Title = "Set name and location to Save File"
+        saveFileDialog1.Filter = "Weather Files (*.dly)|*.dly"
+        saveFileDialog1.FilterIndex = 2
+        saveFileDialog1.RestoreDirectory = True
+        If saveFileDialog1.ShowDialog() = DialogResult.OK Then
             ' OpenFile creates or truncates the chosen file and it is closed at once. Only the
             ' name is kept, and the writer reopens it later.
-            myStream = saveFileDialog11.OpenFile()
+            myStream = saveFileDialog1.OpenFile()
             If (myStream IsNot Nothing) Then
-                Exportfilename = saveFileDialog11.FileName
+                Exportfilename = saveFileDialog1.FileName
                 myStream.Close()
             End If
         Else
@@ -247,11 +247,11 @@ GetNextChar:
                 .Fields("Day").Value = Tday
                 .Fields("Solar_Radiation").Value = 0
                 tMax = Math.Round(tMax, 2)
-                .Fields("Max_Temperature").Value = CDbl(tMax)
+                .Fields("Max_Temperature").Value = tMax
                 tMin = Math.Round(tMin, 2)
-                .Fields("Min_Temperature").Value = CDbl(tMin)
+                .Fields("Min_Temperature").Value = tMin
                 tprecip = Math.Round(tprecip, 2)
-                .Fields("Total_Precipitation").Value = CDbl(tprecip)
+                .Fields("Total_Precipitation").Value = tprecip
                 .Fields("Relative_Humidity").Value = 0
                 .Fields("Wind_Speed").Value = 0
                 .Fields("CO2").Value = 0
@@ -394,30 +394,23 @@ mainA_valdat:
     End Sub
     Sub WriteflatfileTb()
         On Error GoTo mainA_writflatfiletb
-        Dim Date_Renamed As String, s_year As String, s_month As String
-        Dim sC, sD, s_Sun, smax_temp, smin_temp, sprecip, srelative_humidity, swind, sC4 As String
-        Dim dbpcQ, cv, i, Qc, tmon, tyear, iyear, iday, imonth, idimension, idate As Integer
-        Dim DOY As Integer, co2 As String, CO2Dimension As Int16
-        Dim Qa As Double, Qv As Double, mone, day, year2 As String, Line_Renamed As String
-        Dim IQ As Integer, i5 As String, s5 As String
-        i = 0
-        dbpcQ = 0
-        cv = 0
-        Date_Renamed = ""
+        Dim s_year As String, s_month As String
+        Dim s_day, s_Sun, smax_temp, smin_temp, sprecip, srelative_humidity, swind, sCO2 As String
+        Dim iyear, iday, imonth As Integer
+        Dim co2 As String, CO2Dimension As Int16
+        Dim Qa As Double, Qv As Double
+        Dim IQ As Integer, s5 As String
         s_year = ""
         s_month = ""
-        sC = ""
-        sD = ""
+        s_day = ""
         s_Sun = ""
         smax_temp = ""
         smin_temp = ""
         sprecip = ""
         srelative_humidity = ""
         swind = ""
-        sC4 = ""
+        sCO2 = ""
         co2 = 0.0
-        Line_Renamed = ""
-        DOY = 0
         'open file to hold the results
         Dim objWriter As New System.IO.StreamWriter(Exportfilename)
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
@@ -460,12 +453,9 @@ mainA_valdat:
                 iyear = CInt(.Fields("Year").Value)
                 iday = CInt(.Fields("Day").Value)
                 imonth = CInt(.Fields("Month").Value)
-                year2 = f6x_0(iyear)
-                s_year = year2
-                mone = f4x_0(imonth)
-                s_month = mone
-                day = f4x_0(iday)
-                sD = day
+                s_year = f6x_0(iyear)
+                s_month = f4x_0(imonth)
+                s_day = f4x_0(iday)
                 Qa = Val(.Fields("Solar_Radiation").Value)
                 s_Sun = f6_1(Qa)
 Mittemp:
@@ -510,10 +500,10 @@ Mittemp:
                     co2 = CStr(Qv)
                     CO2Dimension = Len(co2)
                 End If
-                sC4 = f6_3(Qv)
+                sCO2 = f6_3(Qv)
 nextrecord:
                 Buffer = ""
-                Buffer = s_year & s_month & sD & s_Sun & smax_temp & smin_temp & sprecip & srelative_humidity & swind & sC4
+                Buffer = s_year & s_month & s_day & s_Sun & smax_temp & smin_temp & sprecip & srelative_humidity & swind & sCO2
                 ' Each record is one line ending in CR LF, with fields joined without separators.
                 objWriter.Write(Buffer & vbCrLf)
                 .MoveNext()
@@ -535,13 +525,10 @@ mainA_writflatfiletb:
 
     Function FarenToCent(ByRef temp As Object)
         On Error GoTo mainA_FarenToCent
-        Dim Ctemp As Double
-        temp = CDbl(temp)
         ' This computes (F - 32) / 1.8, e.g. 212 gives 100. Because temp is ByRef, the caller's
         ' variable is also replaced. On a conversion error the function returns Nothing without
         ' any message.
-        Ctemp = (CDbl(temp) - 32) / 1.8
-        temp = Ctemp
+        temp = (CDbl(temp) - 32) / 1.8
         FarenToCent = temp
         Exit Function
 mainA_FarenToCent:
