@@ -47,9 +47,9 @@ Public Class Main
         objReader = File.OpenText(importfilename)
         Buffer = objReader.ReadLine
         objReader.Close()
-        Dim A As String = ""
-        Dim B As String = ""
-        Dim C As String = ""
+        Dim DateString As String = ""
+        Dim PETString As String = ""
+        Dim TMaxString As String = ""
         Dim CharPos As Integer
         Y = 0
         For CharPos = 1 To Len(Buffer)
@@ -59,21 +59,21 @@ Public Class Main
             Else
                 Select Case Y
                     Case 0
-                        A = A + CharB
+                        DateString = DateString + CharB
                     Case 1
-                        B = B + CharB
+                        PETString = PETString + CharB
                     Case 2
-                        C = C + CharB
+                        TMaxString = TMaxString + CharB
                 End Select
             End If
         Next CharPos
-        If Trim(A) <> "Date" Then
+        If Trim(DateString) <> "Date" Then
             MsgBox(" The File you seleced is not a valued TexasET txt File", MsgBoxStyle.Critical)
             Exit Sub
-        ElseIf Trim(B) <> "PET" Then
+        ElseIf Trim(PETString) <> "PET" Then
             MsgBox(" The File you seleced is not a valued TexasET txt File", MsgBoxStyle.Critical)
             Exit Sub
-        ElseIf Trim(C) <> "MaxTemp" Then
+        ElseIf Trim(TMaxString) <> "MaxTemp" Then
             MsgBox(" The File you seleced is not a valued TexasET txt File", MsgBoxStyle.Critical)
             Exit Sub
         End If
@@ -279,28 +279,28 @@ Endofthe_For:
             rsD!year = tyear
             rsD!Month = tmon
             rsD!Day = Tday
-            rsD!Solar_Radiation = CDbl(tsrad)
+            rsD!Solar_Radiation = tsrad
             ' A 999 marker becomes (999 − 32) / 1.8 = 537.22 here. Valdata's limit of 50 sets it
             ' back to 999, so the marker survives the conversion.
             tMax = FarenToCent(tMax)
             tMax = Math.Round(tMax, 2)
-            rsD!Max_Temperature = CDbl(tMax)
+            rsD!Max_Temperature = tMax
             tMin = FarenToCent(tMin)
             tMin = Math.Round(tMin, 2)
-            rsD!Min_Temperature = CDbl(tMin)
+            rsD!Min_Temperature = tMin
             ' Precipitation is read in inches and stored in millimetres; for example, 0.50 ×
             ' 25.3999996185303 gives 12.70 after rounding. The 999 marker becomes 25374, which
             ' Valdata's upper limit of 500 turns back into 999.
             tprecip = tprecip * 25.3999996185303
             tprecip = Math.Round(tprecip, 2)
-            rsD!Total_Precipitation = CDbl(tprecip)
+            rsD!Total_Precipitation = tprecip
             ck = CStr(trhum)
             If ck = "" Then
                 rsD!Relative_Humidity = 0
             Else
                 ' Humidity percent is stored as a fraction, so 65 becomes 0.65.
                 trhum = trhum / 100
-                rsD!Relative_Humidity = CDbl(trhum)
+                rsD!Relative_Humidity = trhum
             End If
             ck = CStr(twv)
             ck2 = CStr(twv2)
@@ -313,13 +313,13 @@ Endofthe_For:
                 ' Wind is scaled by 0.4469 to metres per second, so 10 gives 4.47 after rounding.
                 twv2 = twv2 * 0.4469
                 twv2 = Math.Round(twv2, 2)
-                rsD!Wind_Speed = CDbl(twv2)
+                rsD!Wind_Speed = twv2
                 GoTo bypass
             End If
             If twv2 = 0 Then
                 twv = twv * 0.4469
                 twv = Math.Round(twv, 2)
-                rsD!Wind_Speed = CDbl(twv)
+                rsD!Wind_Speed = twv
                 GoTo bypass
             End If
             If twv <> 0 And twv2 <> 0 Then
@@ -328,7 +328,7 @@ Endofthe_For:
                 twv = (twv2 + twv) / 2
                 twv = twv * 0.4469
                 twv = Math.Round(twv, 2)
-                rsD!Wind_Speed = CDbl(twv)
+                rsD!Wind_Speed = twv
             End If
 bypass:
             rsD!CO2 = 0 'no data
@@ -461,7 +461,7 @@ theend:
                 ' 0.04184 gives 20.92. Running Valdata twice on the same rows would scale them
                 ' again.
                 gofix = rsD1!Solar_Radiation * 0.04184 ' convert meelearls sorad to mj/m2
-                rsD1.Fields("Solar_Radiation").Value = CDbl(Math.Round(gofix, 2))
+                rsD1.Fields("Solar_Radiation").Value = Math.Round(gofix, 2)
             End If
             ' Temperatures outside −50 to 50 °C and precipitation outside 0 to 500 mm are marked
             ' 999. Humidity or wind values out of range are set to 0 instead.
@@ -506,11 +506,11 @@ theend:
         Dim YEAR As String, month As String, Day As String, Solar_Radiation As String, Max_Temperature As String, Min_Temperature As String
         Dim Total_Precipitation As String, Relative_Humidity As String, CO2 As String
         Dim objWriter As StreamWriter
-        Dim YY As Integer
-        Dim results As String = ""
-        Dim wstring As String = ""
+        Dim rowYear As Integer
+        Dim CO2Field As String = ""
+        Dim Wind_Speed As String = ""
         Dim y As Integer
-        Dim diff As Double
+        Dim CO2Value As Double
         objWriter = File.CreateText(Exportfilename)
 
         DlyTbl = MyDatabaseWf.OpenRecordset("dly_temp")
@@ -549,15 +549,15 @@ theend:
         Dim rsT2 As dao.Recordset = DlyTbl
         rsT2.Index = "date" ' sort by date
         rsT2.MoveFirst()
-        Dim daytest As Integer, monthtest3 As Integer
+        Dim rowDay As Integer, rowMonth As Integer
         Do While rsT2.EOF = False
 
-            YY = CInt(rsT2!Year)
-            daytest = CInt(rsT2!Day)
-            monthtest3 = CInt(rsT2!Month)
-            YEAR = f6x_0(YY)
-            month = f4x_0(monthtest3)
-            Day = f4x_0(daytest)
+            rowYear = CInt(rsT2!Year)
+            rowDay = CInt(rsT2!Day)
+            rowMonth = CInt(rsT2!Month)
+            YEAR = f6x_0(rowYear)
+            month = f4x_0(rowMonth)
+            Day = f4x_0(rowDay)
 
             Solar_Radiation = f6_1(Val(rsT2!Solar_Radiation))
 
@@ -579,37 +579,37 @@ theend:
 
             Relative_Humidity = f6_2(Val(rsT2!Relative_Humidity))
 
-            wstring = f6_2(Val(rsT2!Wind_Speed))
+            Wind_Speed = f6_2(Val(rsT2!Wind_Speed))
 
             ' Every imported row stores CO2 as 0, so this branch runs for each row. The rounding
             ' steps shorten the value to at most six characters before formatting.
             If Val(rsT2!CO2) = 0 Then ' this prevents the matlab part ( green line) from seeing CO2 values
                 CO2 = CStr(Val(rsT2!CO2))
                 y = Len(CO2)
-                diff = CDbl((Val(rsT2!CO2)))
+                CO2Value = Val(rsT2!CO2)
                 If y > 6 Then
-                    diff = Math.Round(diff, 2)
-                    CO2 = CStr(diff)
+                    CO2Value = Math.Round(CO2Value, 2)
+                    CO2 = CStr(CO2Value)
                     y = Len(CO2)
                 End If
                 If y > 6 Then
-                    diff = Math.Round(diff, 1)
-                    CO2 = CStr(diff)
+                    CO2Value = Math.Round(CO2Value, 1)
+                    CO2 = CStr(CO2Value)
                     y = Len(CO2)
                 End If
                 If y > 6 Then
-                    diff = Math.Round(diff, 0)
-                    CO2 = CStr(diff)
+                    CO2Value = Math.Round(CO2Value, 0)
+                    CO2 = CStr(CO2Value)
                     y = Len(CO2)
                 End If
-                results = f6_3(diff)
+                CO2Field = f6_3(CO2Value)
             End If
 
             Buffer = ""
             ' The field order fixes the column layout of the daily file: date, solar radiation,
             ' maximum and minimum temperature, precipitation, humidity, wind and CO2.
             Buffer = YEAR & month & Day & Solar_Radiation & Max_Temperature & Min_Temperature
-            Buffer = Buffer & Total_Precipitation & Relative_Humidity & wstring & results
+            Buffer = Buffer & Total_Precipitation & Relative_Humidity & Wind_Speed & CO2Field
             ' Each record ends with CR LF.
             objWriter.Write(Buffer & vbCrLf)
             rsT2.MoveNext()
