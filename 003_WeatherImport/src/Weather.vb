@@ -93,7 +93,7 @@ ErrBlk:
     Function Leapyear(ByVal myyear As Integer)
         On Error GoTo ErrBlk
         Dim StYr As String
-        Dim i4 As Double
+        Dim quotient As Double
 
 
         '+*************************************************************
@@ -106,9 +106,9 @@ ErrBlk:
 
         Select Case Y
             Case 0
-                i4 = CStr(myyear / 400)
+                quotient = myyear / 400
             Case 1
-                i4 = CStr(myyear / 4)
+                quotient = myyear / 4
         End Select
 
         LeapY = True
@@ -116,9 +116,9 @@ ErrBlk:
         Dim j As Integer
         Dim k As Integer
         j = 1
-        k = Len(Str(i4))
+        k = Len(Str(quotient))
         For i = j To k
-            CharX = Mid(Str(i4), i, 1)
+            CharX = Mid(Str(quotient), i, 1)
             Select Case Asc(CharX)
                 Case 46
                     LeapY = False
@@ -220,7 +220,7 @@ ErrBlk:
     ''' </summary>
     Sub fillfirstfile()
         On Error GoTo ErrBlk
-        Dim strpdate As String
+        Dim column As String
 
         MyDatabase.Execute("delete from dly_temp")
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
@@ -269,17 +269,17 @@ ErrBlk:
                                     Else
                                         .Fields("precip").Value = (Val(Trim(Mid(buffer, 33, 6))))
                                     End If
-                                    strpdate = Trim(Mid(buffer, 39, 6))
+                                    column = Trim(Mid(buffer, 39, 6))
                                     ' A blank RHUM or wind column is stored as 0, not 999.
                                     ' FillAveTbl later leaves RHUM 0 out of the average but still
                                     ' counts wind 0.
-                                    If strpdate = "" Then
+                                    If column = "" Then
                                         .Fields("RHUM").Value = 0
                                     Else
                                         .Fields("RHUM").Value = (Val(Trim(Mid(buffer, 39, 6))))
                                     End If
-                                    strpdate = Trim(Mid(buffer, 45, 6))
-                                    If strpdate = "" Then
+                                    column = Trim(Mid(buffer, 45, 6))
+                                    If column = "" Then
                                         .Fields("wind").Value = 0
                                     Else
                                         .Fields("wind").Value = (Val(Trim(Mid(buffer, 45, 6))))
@@ -287,8 +287,8 @@ ErrBlk:
                                     ' CO2 is read only when the line runs past column 51. Shorter
                                     ' lines get CO2 = 0.
                                     If Len(buffer) > 51 Then
-                                        strpdate = Trim(Mid(buffer, 51, 6))
-                                        If strpdate = "" Then
+                                        column = Trim(Mid(buffer, 51, 6))
+                                        If column = "" Then
                                             .Fields("CO2").Value = 0
                                         Else
                                             .Fields("CO2").Value = Val(Trim(Mid(buffer, 51, 6)))
@@ -425,12 +425,12 @@ ErrBlk:
         Dim mydmY As String = ""
         Dim mydmM As String = ""
         Dim mydmD As String = ""
-        Dim Myi As Integer
+        Dim myday As Integer
         Dim i As Integer
 
         Dim myyear As Integer
-        Dim Rain As Double
-        Dim Rtemp As String
+        Dim CO2Val As Double
+        Dim CO2Text As String
 
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
 
@@ -440,11 +440,11 @@ ErrBlk:
             .MoveFirst()
             Do Until .EOF
                 myyear = .Fields("Year").Value
-                Myi = (.Fields("Day").Value)
+                myday = (.Fields("Day").Value)
                 i = .Fields("Month").Value
                 mydmY = f6x_0(myyear)
                 mydmM = f4x_0(i)
-                mydmD = f4x_0(Myi)
+                mydmD = f4x_0(myday)
                 mysrad = f6_1(Val(.Fields("SRAD").Value))
                 myTmax = f6_2(Val(.Fields("Tmax").Value))
                 myTmin = f6_2(Val((.Fields("Tmin").Value)))
@@ -464,30 +464,30 @@ ErrBlk:
                 End If
                 myrhum = f6_2(Val(.Fields("RHUM").Value))
                 mywind = f6_2(Val(.Fields("wind").Value))
-                Rtemp = Val(.Fields("CO2").Value)
-                X = Len(Rtemp)
+                CO2Text = Val(.Fields("CO2").Value)
+                X = Len(CO2Text)
 
-                Rain = Val(.Fields("CO2").Value)
+                CO2Val = Val(.Fields("CO2").Value)
 
                 ' Rounding goes from 2 to 1 to 0 decimals, stopping as soon as the text fits
                 ' in 6 characters.
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 2)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 2)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 1)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 1)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
 
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 0)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 0)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
-                myCO2 = f6_3(Rain)
+                myCO2 = f6_3(CO2Val)
                 buffer = ""
                 buffer = mydmY & mydmM & mydmD & mysrad & myTmax & myTmin & myPrecip & myrhum & mywind & myCO2
 
@@ -566,13 +566,13 @@ ErrBlk:
         Dim mydmY As String = ""
         Dim mydmM As String = ""
         Dim mydmD As String = ""
-        Dim Myi As Integer
+        Dim myday As Integer
         Dim i As Integer
 
-        Dim kont As Integer
+        Dim lastyear As Integer
         Dim myyear As Integer
-        Dim Rain As Double
-        Dim Rtemp As String
+        Dim CO2Val As Double
+        Dim CO2Text As String
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
 
         Dim sw As StreamWriter = File.CreateText(Wyofilename)
@@ -587,12 +587,12 @@ ErrBlk:
 
             ' First pass: Numyear grows by one at each change of year in date order, so 2000-2002
             ' adds 2. It is added to the current value and not reset here.
-            kont = .Fields("year").Value
+            lastyear = .Fields("year").Value
 
             Do Until .EOF
-                If kont <> .Fields("year").Value Then
+                If lastyear <> .Fields("year").Value Then
                     Numyear = Numyear + 1
-                    kont = .Fields("year").Value
+                    lastyear = .Fields("year").Value
                 End If
                 .MoveNext()
             Loop
@@ -608,11 +608,11 @@ ErrBlk:
             .MoveFirst()
             Do Until .EOF
                 myyear = .Fields("Year").Value
-                Myi = (.Fields("Day").Value)
+                myday = (.Fields("Day").Value)
                 i = .Fields("Month").Value
                 mydmY = f6x_0(myyear)
                 mydmM = f4x_0(i)
-                mydmD = f4x_0(Myi)
+                mydmD = f4x_0(myday)
                 mysrad = f6_1(Val(.Fields("SRAD").Value))
                 myTmax = f6_2(Val(.Fields("Tmax").Value))
                 myTmin = f6_2(Val((.Fields("Tmin").Value)))
@@ -629,27 +629,27 @@ ErrBlk:
                 End If
                 myrhum = f6_2(Val(.Fields("RHUM").Value))
                 mywind = f6_2(Val(.Fields("wind").Value))
-                Rtemp = Val(.Fields("CO2").Value)
-                X = Len(Rtemp)
+                CO2Text = Val(.Fields("CO2").Value)
+                X = Len(CO2Text)
 
-                Rain = Val(.Fields("CO2").Value)
+                CO2Val = Val(.Fields("CO2").Value)
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 2)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 2)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 1)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 1)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
 
                 If X > 6 Then
-                    Rain = Math.Round(Rain, 0)
-                    Rtemp = CStr(Rain)
-                    X = Len(Rtemp)
+                    CO2Val = Math.Round(CO2Val, 0)
+                    CO2Text = CStr(CO2Val)
+                    X = Len(CO2Text)
                 End If
-                myCO2 = f6_3(Rain)
+                myCO2 = f6_3(CO2Val)
                 buffer = ""
                 buffer = mydmY & mydmM & mydmD & mysrad & myTmax & myTmin & myPrecip & myrhum & mywind & myCO2
 
@@ -675,20 +675,20 @@ ErrBlk:
         ' output from this run.
         Exists = System.IO.File.Exists(WPath & "Wyoming.DLY")
         If Exists Then
-            Dim fass As New IO.FileInfo(WPath & "Wyoming.DLY")
-            fass.Delete()
+            Dim oldFile As New IO.FileInfo(WPath & "Wyoming.DLY")
+            oldFile.Delete()
         End If
 
         Exists = System.IO.File.Exists(WPath & "Wyoming.INP")
         If Exists Then
-            Dim fass As New IO.FileInfo(WPath & "Wyoming.INP")
-            fass.Delete()
+            Dim oldFile As New IO.FileInfo(WPath & "Wyoming.INP")
+            oldFile.Delete()
         End If
 
         Exists = System.IO.File.Exists(WPath & "Wyoming.OUT")
         If Exists Then
-            Dim fass As New IO.FileInfo(WPath & "Wyoming.OUT")
-            fass.Delete()
+            Dim oldFile As New IO.FileInfo(WPath & "Wyoming.OUT")
+            oldFile.Delete()
         End If
 
         WriteWYOMING()
@@ -1146,45 +1146,45 @@ ErrBlk:
     ''' </summary>
     Sub MissingDayA()
         On Error GoTo ErrBlk
-        Dim sd As Integer
-        Dim ed As Integer
-        Dim s1 As Integer
-        Dim s As Integer
-        Dim kkyear As Integer
-        Dim k As Integer
+        Dim firstyear As Integer
+        Dim lastyear As Integer
+        Dim monthdays As Integer
+        Dim month As Integer
+        Dim fillyear As Integer
+        Dim day As Integer
 
         DlyAveTbl = MyDatabase.OpenRecordset("DlyTempAve")
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
 
         ' Find the begining year and end year
-        sd = 9999
-        ed = 0
+        firstyear = 9999
+        lastyear = 0
         With DlyTbl
             .MoveFirst()
             Do While .EOF = False
-                If .Fields("year").Value < sd Then sd = .Fields("year").Value
-                If .Fields("year").Value > ed Then ed = .Fields("year").Value
+                If .Fields("year").Value < firstyear Then firstyear = .Fields("year").Value
+                If .Fields("year").Value > lastyear Then lastyear = .Fields("year").Value
                 .MoveNext()
             Loop
 
             ' Fill missing with the average
-            For kkyear = sd To ed
+            For fillyear = firstyear To lastyear
                 ' The return value is ignored here. The month loop below reads the global LeapY,
                 ' which this call sets.
-                Leapyear(kkyear)
-                For s = 1 To 12
+                Leapyear(fillyear)
+                For month = 1 To 12
                     ' Day counts come from MonthArray12, so LoadMonth12 must run before this.
                     ' February is raised to 29 only for leap years.
-                    s1 = MonthArray12(s, 2)
+                    monthdays = MonthArray12(month, 2)
                     If LeapY = True Then
-                        If s = 2 Then
-                            s1 = 29
+                        If month = 2 Then
+                            monthdays = 29
                         End If
                     End If
-                    For k = 1 To s1   ' Day
+                    For day = 1 To monthdays
                         '******************
                         .Index = "date"
-                        .Seek("=", kkyear, s, k)
+                        .Seek("=", fillyear, month, day)
 
                         ' Only dates that have no row are added. Rows read from the file are never
                         ' overwritten by averages.
@@ -1194,11 +1194,11 @@ ErrBlk:
                             ' The fill values are that calendar day's averages from FillAveTbl, so
                             ' FillAveTbl must run first. Feb 29 can only have averages from leap
                             ' years in the data. CO2 is not set on filled rows.
-                            DlyAveTbl.Seek("=", s, k)
+                            DlyAveTbl.Seek("=", month, day)
                             .AddNew()
-                            .Fields("year").Value = kkyear
-                            .Fields("month").Value = s
-                            .Fields("day").Value = k
+                            .Fields("year").Value = fillyear
+                            .Fields("month").Value = month
+                            .Fields("day").Value = day
                             .Fields("SRAD").Value = DlyAveTbl.Fields("SRADA").Value
                             .Fields("tMax").Value = DlyAveTbl.Fields("tMaxA").Value
                             .Fields("tMin").Value = DlyAveTbl.Fields("tMinA").Value

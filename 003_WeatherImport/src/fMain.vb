@@ -6,14 +6,9 @@ Public Class fMain
 
     ''' <summary>
     ''' This re-centres the form each time it is activated, including when another form shows it
-    ''' again. The screen size values are read but do not affect the position.
+    ''' again.
     ''' </summary>
     Private Sub fMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        Dim newheigt As Integer
-        Dim newwidth As Integer
-
-        newheigt = Screen.PrimaryScreen.Bounds.Size.Height
-        newwidth = Screen.PrimaryScreen.Bounds.Size.Width
         Me.CenterToScreen()
     End Sub
 
@@ -235,7 +230,7 @@ Public Class fMain
         OpenFileDialog1.Title = "Open A File Saved As Excal Text"
         OpenFileDialog1.Filter = "Excal Files (*.txt)|*.txt|All Files (*.*)|*.*"
         OpenFileDialog1.ShowDialog()
-        Globle.importfilename = OpenFileDialog1.FileName.ToString
+        Globle.importfilename = OpenFileDialog1.FileName
 
         On Error GoTo MyErrorHandler
 
@@ -403,7 +398,7 @@ MyErrorHandler:
         OpenFileDialog1.Title = "Open A dly file to add to another dly File"
         OpenFileDialog1.Filter = "Daily File (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
-        Globle.importfilename = OpenFileDialog1.FileName.ToString
+        Globle.importfilename = OpenFileDialog1.FileName
 
         Globle.MyDatabase.Execute("delete from dly_temp")
         Globle.DlyTbl = Globle.MyDatabase.OpenRecordset("dly_temp")
@@ -446,7 +441,7 @@ MyErrorHandler:
         OpenFileDialog1.Title = "Open A dly file you want to add the another dly File to"
         OpenFileDialog1.Filter = "Daily File (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
-        Globle.Exportfilename = OpenFileDialog1.FileName.ToString
+        Globle.Exportfilename = OpenFileDialog1.FileName
 
         ' dly_temp is not cleared again, so the second file's dates are checked against the first
         ' file's rows.
@@ -512,7 +507,7 @@ MyErrorHandler:
         Dim bufferx As String, bufferx1 As String
         Dim mydriver As String
         Dim XX As Integer
-        Dim temp4 As Boolean
+        Dim PathOK As Boolean
         Globle.importfilename = ""
         Globle.LatX = 0.0
         Globle.LongX = 0.0
@@ -523,7 +518,7 @@ MyErrorHandler:
         OpenFileDialog1.Title = "Open Database"
         OpenFileDialog1.Filter = "Database (*.mdb)|*.mdb"
         OpenFileDialog1.ShowDialog()
-        Globle.MDBPath = OpenFileDialog1.FileName.ToString
+        Globle.MDBPath = OpenFileDialog1.FileName
         If Globle.MDBPath = "" Then
             Exit Sub
         End If
@@ -563,8 +558,8 @@ MyErrorHandler:
         If Not y = -1 Then
             Globle.DLYPath = Globle.DLYPath & "apexprog\"
         End If
-        temp4 = IsPathOK(Globle.MDBPath2, Globle.MDBName)
-        If temp4 Then
+        PathOK = IsPathOK(Globle.MDBPath2, Globle.MDBName)
+        If PathOK Then
             Me.Hide()
             frmWXPM.Show()
         End If
@@ -613,7 +608,7 @@ MyErrorHandler:
         Dim bufferx As String, bufferx1 As String
         Dim mydriver As String
         Dim XX As Integer
-        Dim temp4 As Boolean
+        Dim PathOK As Boolean
         Globle.importfilename = ""
         Globle.LatX = 0.0
         Globle.LongX = 0.0
@@ -624,7 +619,7 @@ MyErrorHandler:
         OpenFileDialog1.Title = "Open Database"
         OpenFileDialog1.Filter = "Database (*.mdb)|*.mdb"
         OpenFileDialog1.ShowDialog()
-        Globle.MDBPath = OpenFileDialog1.FileName.ToString
+        Globle.MDBPath = OpenFileDialog1.FileName
         If Globle.MDBPath = "" Then
             Exit Sub
         End If
@@ -659,8 +654,8 @@ MyErrorHandler:
         If Not y = -1 Then
             Globle.DLYPath = Globle.DLYPath & "apexprog\"
         End If
-        temp4 = IsPathOK(Globle.MDBPath2, Globle.MDBName)
-        If temp4 Then
+        PathOK = IsPathOK(Globle.MDBPath2, Globle.MDBName)
+        If PathOK Then
             Me.Hide()
             frmUpdateWS.Show()
         End If
@@ -674,7 +669,7 @@ MyErrorHandler:
         Dim bufferx As String, bufferx1 As String
         Dim mydriver As String
         Dim XX As Integer
-        Dim temp4 As Boolean
+        Dim PathOK As Boolean
         Globle.importfilename = ""
         Globle.LatX = 0.0
         Globle.LongX = 0.0
@@ -685,7 +680,7 @@ MyErrorHandler:
         OpenFileDialog1.Title = "Open Database"
         OpenFileDialog1.Filter = "Database (*.mdb)|*.mdb"
         OpenFileDialog1.ShowDialog()
-        Globle.MDBPath = OpenFileDialog1.FileName.ToString
+        Globle.MDBPath = OpenFileDialog1.FileName
         If Globle.MDBPath = "" Then
             Exit Sub
         End If
@@ -720,8 +715,8 @@ MyErrorHandler:
         If Not y = -1 Then
             Globle.DLYPath = Globle.DLYPath & "apexprog\"
         End If
-        temp4 = IsPathOK(Globle.MDBPath2, Globle.MDBName)
-        If temp4 Then
+        PathOK = IsPathOK(Globle.MDBPath2, Globle.MDBName)
+        If PathOK Then
             Me.Hide()
             frmDeleteWS.Show()
         End If

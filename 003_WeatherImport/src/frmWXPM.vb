@@ -102,24 +102,24 @@ Public Class frmWXPM
     Public Sub GotTwoYr()
         ' make sure teher is tow year in file
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
-        Dim XX, LysY, YSize As Integer
-        Dim YAyYHd(0), Yr, CY As Integer
+        Dim XX, PrevYear, YSize As Integer
+        Dim YearList(0), DayCount, FullYears As Integer
         ' Distinct years are stored from index 1 in date order, and index 0 later holds their
         ' count. Every year has at least one record, so RecordCount gives enough room.
-        ReDim YAyYHd(DlyTbl.RecordCount + 50)
+        ReDim YearList(DlyTbl.RecordCount + 50)
         YSize = 0
         With DlyTbl
             .Index = "date"
             .MoveFirst()
-            LysY = !Year
+            PrevYear = !Year
             YSize = YSize + 1
-            YAyYHd(YSize) = !Year
+            YearList(YSize) = !Year
             While Not .EOF
                 ' Records come in date-index order, so a change of year always starts a new year.
-                If !Year <> LysY Then
-                    LysY = !Year
+                If !Year <> PrevYear Then
+                    PrevYear = !Year
                     YSize = YSize + 1
-                    YAyYHd(YSize) = !Year
+                    YearList(YSize) = !Year
                 End If
                 .MoveNext()
             End While
@@ -132,30 +132,30 @@ Public Class frmWXPM
             TwoYRGood = False
             fraWait1.Close()
         Else
-            YAyYHd(0) = YSize
-            CY = 0
+            YearList(0) = YSize
+            FullYears = 0
             With DlyTbl
-                For XX = 1 To YAyYHd(0)
-                    Yr = 0
+                For XX = 1 To YearList(0)
+                    DayCount = 0
                     .MoveFirst()
                     While Not .EOF
-                        If !YEAR = YAyYHd(XX) Then
+                        If !YEAR = YearList(XX) Then
                             ' One 999 in tMax, tMin or precip rejects that whole year: the jump
-                            ' lands past the CY increment, and the next year starts again from the
-                            ' first record.
+                            ' lands past the FullYears increment, and the next year starts again
+                            ' from the first record.
                             If !tMax = 999 Then GoTo NoOkay2
                             If !tMin = 999 Then GoTo NoOkay2
                             If !precip = 999 Then GoTo NoOkay2
-                            Yr = Yr + 1
+                            DayCount = DayCount + 1
                         End If
                         .MoveNext()
                     End While
                     ' A year counts as complete with 365 or more usable days, so a leap year still
                     ' passes with one day short.
-                    If Yr > 364 Then CY = CY + 1
+                    If DayCount > 364 Then FullYears = FullYears + 1
 NoOkay2:
                 Next
-                If CY < 2 Then
+                If FullYears < 2 Then
                     MsgBox(" to make a Month weather File for new weather station you must have two years of data." & _
                            "no Days can be missing or have missing date (999).", MsgBoxStyle.Critical)
                     lbltile3.Text = ""
@@ -989,11 +989,10 @@ ERR_OUT:
         C02 = ""
 
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
-        Dim buffer1AA, CO2X As String, Vo2Dbl As Double
-        buffer1AA = ""
+        Dim CO2X As String, CO2Dbl As Double
         CO2X = ""
-        Dim fileErr As TextWriter
-        fileErr = File.CreateText(WPath & "Ep3456.wh1")
+        Dim wh1File As TextWriter
+        wh1File = File.CreateText(WPath & "Ep3456.wh1")
         With DlyTbl
             .Index = "date"
             .MoveFirst()
@@ -1028,35 +1027,35 @@ ERR_OUT:
                 If Val(!CO2) <> 0 Then
                     buffer = CStr(Val(!CO2))
                     AA = Len(buffer)
-                    Vo2Dbl = Val(!CO2)
+                    CO2Dbl = Val(!CO2)
                     If AA > 6 Then
-                        Vo2Dbl = Val(!CO2)
-                        Vo2Dbl = Math.Round(Vo2Dbl, 2)
-                        buffer = CStr(Vo2Dbl)
+                        CO2Dbl = Val(!CO2)
+                        CO2Dbl = Math.Round(CO2Dbl, 2)
+                        buffer = CStr(CO2Dbl)
                         AA = Len(buffer)
                     End If
                     If AA > 6 Then
-                        Vo2Dbl = Val(!CO2)
-                        Vo2Dbl = Math.Round(Vo2Dbl, 1)
-                        buffer = CStr(Vo2Dbl)
+                        CO2Dbl = Val(!CO2)
+                        CO2Dbl = Math.Round(CO2Dbl, 1)
+                        buffer = CStr(CO2Dbl)
                         AA = Len(buffer)
                     End If
                     If AA > 6 Then
-                        Vo2Dbl = Val(!CO2)
-                        Vo2Dbl = Math.Round(Vo2Dbl, 0)
-                        buffer = CStr(Vo2Dbl)
+                        CO2Dbl = Val(!CO2)
+                        CO2Dbl = Math.Round(CO2Dbl, 0)
+                        buffer = CStr(CO2Dbl)
                         AA = Len(buffer)
                     End If
-                    CO2X = f6_3(Vo2Dbl)
+                    CO2X = f6_3(CO2Dbl)
                 End If
                 buffer = ""
                 buffer = YearX & MONTH & DAY & SRAD & TMAX & TMIN & PRECIP & RHUM & WIND & CO2X
-                fileErr.Write(buffer & vbCrLf)
+                wh1File.Write(buffer & vbCrLf)
                 .MoveNext()
             End While
             .Close()
         End With
-        fileErr.Close()
+        wh1File.Close()
 
         Exit Sub
 ERR_OUT:
