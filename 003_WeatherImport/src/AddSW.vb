@@ -27,7 +27,7 @@ Public Class AddSW
         OpenFileDialog1.Title = "Open Database"
         OpenFileDialog1.Filter = "Database (*.mdb)|*.mdb"
         OpenFileDialog1.ShowDialog()
-        MDBPath = OpenFileDialog1.FileName.ToString()
+        MDBPath = OpenFileDialog1.FileName
 
         Dim stPos As Integer
         Dim stVal As String
@@ -169,7 +169,7 @@ ErrorHandler:
         OpenFileDialog1.Filter = "Daily File (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
 
-        importfilename = OpenFileDialog1.FileName.ToString()
+        importfilename = OpenFileDialog1.FileName
         ' A cancelled dialog leaves FileName empty, so nothing is merged.
         If importfilename = "" Then
             Exit Sub
@@ -206,7 +206,7 @@ ErrorHandler:
                     If Len(buffer) > 51 Then
                         .Fields("CO2").Value = Val(Trim(Mid(buffer, 51, 6)))
                     Else
-                        .Fields("CO2").Value = CInt(0)
+                        .Fields("CO2").Value = 0
                     End If
                     .Update()
                 Else
@@ -223,7 +223,7 @@ ErrorHandler:
                     If Len(buffer) > 51 Then
                         .Fields("CO2").Value = Val(Trim(Mid(buffer, 51, 6)))
                     Else
-                        .Fields("CO2").Value = CInt(0)
+                        .Fields("CO2").Value = 0
                     End If
                     .Update()
                 End If
@@ -453,7 +453,6 @@ ErrorHandler:
     End Function
 
     Private Sub cmdContinue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdContinue.Click
-        Dim missingTable As dao.Recordset
         ' LatX stays 0 until a station is picked in cboLoc, so this also serves as the "no station
         ' selected" check. A station whose latitude is exactly 0 is stopped here too.
         If LatX = 0 Then
@@ -483,8 +482,7 @@ ErrorHandler:
         ' FYear and LYear come from the first and last rows in "date" order. If the last year is
         ' 29 above the first, Numyear is 30.
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
-        missingTable = DlyTbl
-        With missingTable
+        With DlyTbl
             .Index = "date"
 
             .MoveFirst()
@@ -492,7 +490,6 @@ ErrorHandler:
             .MoveLast()
             LYear = .Fields("year").Value
         End With
-        missingTable = Nothing
 
         Numyear = (LYear - FYear) + 1
         ' WrightSite needs Numyear and FYear set above. The file it writes names Ep3456.wh1, which
@@ -726,7 +723,7 @@ ErrorHandler:
                 ' A CO2 flagged 999 becomes 0 rather than an average.
                 If .Fields("CO2").Value = 999 Then
                     .Edit()
-                    .Fields("CO2").Value = CInt(0)
+                    .Fields("CO2").Value = 0
                     .Update()
                 End If
                 .MoveNext()
@@ -876,7 +873,7 @@ ErrorHandler:
                     .Fields("CO2").Value = Val(Trim(Mid(buffer, 51, 6)))
 
                 Else
-                    .Fields("CO2").Value = CInt(0)
+                    .Fields("CO2").Value = 0
                 End If
                 .Update()
             End While
@@ -1296,7 +1293,7 @@ ErrorHandler:
         Dim Y1 As Integer
         Dim d1 As Integer
         Dim m1 As Integer
-        Dim co2sum As Double
+        Dim CO2Val As Double
 
         On Error GoTo ErrorHandler
         DlyTbl = MyDatabase.OpenRecordset("dly_temp")
@@ -1342,36 +1339,35 @@ ErrorHandler:
 
                 outRhum = f6_2(Val(.Fields("RHUM").Value))
                 outWind = f6_2(Val(.Fields("wind").Value))
-                co2sum = Val(.Fields("CO2").Value)
-                Dim testData As String
-                testData = co2sum
-                X = Len(testData)
+                CO2Val = Val(.Fields("CO2").Value)
+                Dim CO2Text As String
+                CO2Text = CO2Val
+                X = Len(CO2Text)
 
-                co2sum = Val(.Fields("CO2").Value)
+                CO2Val = Val(.Fields("CO2").Value)
                 If X > 6 Then
                     ' it is to long, round it to 2 places
-                    co2sum = Math.Round(co2sum, 2)
-                    testData = co2sum
-                    X = Len(testData)
+                    CO2Val = Math.Round(CO2Val, 2)
+                    CO2Text = CO2Val
+                    X = Len(CO2Text)
                 End If
                 If X > 6 Then
                     ' it is to long, round it to 1 place
-                    co2sum = Math.Round(co2sum, 1)
-                    testData = co2sum
-                    X = Len(testData)
+                    CO2Val = Math.Round(CO2Val, 1)
+                    CO2Text = CO2Val
+                    X = Len(CO2Text)
                 End If
                 If X > 6 Then
                     ' it is to long, round it to a whole number
-                    co2sum = Math.Round(co2sum, 0)
-                    testData = co2sum
-                    X = Len(testData)
+                    CO2Val = Math.Round(CO2Val, 0)
+                    CO2Text = CO2Val
+                    X = Len(CO2Text)
                 End If
-                outCO2 = f6_3(co2sum)
+                outCO2 = f6_3(CO2Val)
                 buffer = ""
                 buffer = outYer & outMon & outDay & outSrad & outTmax & outTmin & outPrecip & outRhum & outWind & outCO2
-                ' Write adds no line ending, so carriage return and line feed are appended by
-                ' hand.
-                outFile.Write(buffer & Chr(13) & Chr(10))
+                ' Write adds no line ending, so vbCrLf is appended by hand.
+                outFile.Write(buffer & vbCrLf)
                 .MoveNext()
             End While
             .Close()

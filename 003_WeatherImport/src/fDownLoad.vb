@@ -66,15 +66,15 @@ Public Class fDownLoad
     End Sub
 
     ''' <summary>
-    ''' GF is an AdresNum. On no match, DlyString and TitleString keep their previous values; errors
-    ''' are swallowed and leave the panel as it was.
+    ''' AdresNum picks the NetAddress row. On no match, DlyString and TitleString keep their previous
+    ''' values; errors are swallowed and leave the panel as it was.
     ''' </summary>
-    Public Sub SetuplstInfo(ByVal GF As Integer)
+    Public Sub SetuplstInfo(ByVal AdresNum As Integer)
         On Error GoTo Err_Handler
         Addresio = MyDatabase.OpenRecordset("NetAddress")
         With Addresio
             .Index = "AdNum"
-            .Seek("=", GF)
+            .Seek("=", AdresNum)
             If Not .NoMatch Then
                 ' A dlyexe of "none" in any case hides the convert panel.
                 If UCase(.Fields("dlyexe").Value) = "NONE" Then

@@ -20,7 +20,7 @@ Public Class frmEdit1
         OpenFileDialog1.Filter = "Weather Files (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
 
-        importfilename = OpenFileDialog1.FileName.ToString
+        importfilename = OpenFileDialog1.FileName
 
         If importfilename = "" Then
             Exit Sub
@@ -59,7 +59,7 @@ oops:
         OpenFileDialog1.Filter = "Database (*.mdb)|*.mdb"
         OpenFileDialog1.ShowDialog()
 
-        MDBPath = OpenFileDialog1.FileName.ToString
+        MDBPath = OpenFileDialog1.FileName
 
         Dim j As Integer
         j = Len(Globle.MDBPath)

@@ -75,7 +75,7 @@ Public Class frmExcelFile
             OpenFileDialog1.ShowDialog()
             ' A cancelled dialog leaves an empty name, so File.OpenText fails and control goes to
             ' Err_Handler.
-            importfilename = OpenFileDialog1.FileName.ToString()
+            importfilename = OpenFileDialog1.FileName
 
 
             DlyTbl = MyDatabase.OpenRecordset("dly_temp")

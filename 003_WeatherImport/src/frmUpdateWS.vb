@@ -403,7 +403,7 @@ eWrite_Weather2Setl:
         OpenFileDialog1.Title = "Open a DLY file to make Weather staion from"
         OpenFileDialog1.Filter = "Weather Files (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
-        importfilename = OpenFileDialog1.FileName.ToString()
+        importfilename = OpenFileDialog1.FileName
 
         ' A cancelled dialog returns an empty name, and nothing is changed.
         If importfilename = "" Then
@@ -667,32 +667,32 @@ next1:
                 WindX = f6_2(Val(.Fields("wind").Value))
                 CO2 = ""
                 If Val(.Fields("CO2").Value) <> 0 Then
-                    Dim CO2L As String
+                    Dim CO2Text As String
                     Dim X As Long
-                    Dim Y As Double
+                    Dim CO2Val As Double
 
                     ' If the CO2 text is longer than six characters, it is rounded to 2, then 1,
                     ' then 0 decimals until it fits. For example, 380.12345 (9 characters) becomes
                     ' 380.12 (6 characters) and stops there.
-                    CO2L = Val(.Fields("CO2").Value)
-                    X = Len(CO2L)
-                    Y = Val(.Fields("CO2").Value)
+                    CO2Text = Val(.Fields("CO2").Value)
+                    X = Len(CO2Text)
+                    CO2Val = Val(.Fields("CO2").Value)
                     If X > 6 Then
-                        Y = Math.Round(Y, 2)
-                        CO2L = Y
-                        X = Len(CO2L)
+                        CO2Val = Math.Round(CO2Val, 2)
+                        CO2Text = CO2Val
+                        X = Len(CO2Text)
                     End If
                     If X > 6 Then
-                        Y = Math.Round(Y, 1)
-                        CO2L = Y
-                        X = Len(CO2L)
+                        CO2Val = Math.Round(CO2Val, 1)
+                        CO2Text = CO2Val
+                        X = Len(CO2Text)
                     End If
                     If X > 6 Then
-                        Y = Math.Round(Y, 0)
-                        CO2L = Y
-                        X = Len(CO2L)
+                        CO2Val = Math.Round(CO2Val, 0)
+                        CO2Text = CO2Val
+                        X = Len(CO2Text)
                     End If
-                    CO2 = f6_3(Y)
+                    CO2 = f6_3(CO2Val)
                 End If
                 buffer = ""
                 ' This is one daily record: year, month, day, SRAD, tMax, tMin, precip, RHUM,

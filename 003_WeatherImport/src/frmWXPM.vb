@@ -437,7 +437,7 @@ Err_OUT:
         OpenFileDialog1.Title = "Open a DLY file to make Weather staion from"
         OpenFileDialog1.Filter = "Weather Files (*.dly)|*.dly"
         OpenFileDialog1.ShowDialog()
-        importfilename = OpenFileDialog1.FileName.ToString
+        importfilename = OpenFileDialog1.FileName
         ' Cancel leaves empty the FileName that was cleared above.
         If importfilename = "" Then Exit Sub
         lbltile3.Text = "DLY file to make Weather staion from : " & importfilename
